@@ -1,0 +1,4 @@
+Partial Class frmChart
+    Inherits System.Windows.Controls.UserControl
+
+End Class
