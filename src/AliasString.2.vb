@@ -3,20 +3,12 @@
 ''' name, so a field can stand wherever a column alias string is expected. Changing a value renames
 ''' that column for every table that adds or looks it up through the field.
 ''' </summary>
-Public Class AliasString
+Partial Public Class AliasString
     Public Shared CurrencySum As String = "CurrencySum"
     Public Shared CurrencyLots As String = "CurrencyLots"
     Public Shared lastPrice As String = "lastPrice"
-    Public Shared SellPrice As String = "SellPrice"
-    Public Shared BuyPrice As String = "BuyPrice"
-    Public Shared NowPrice As String = "NowPrice"
-    Public Shared SpotPrice As String = "SpotPrice"
-    Public Shared BuyLots As String = "BuyLots"
-    Public Shared SellLots As String = "SellLots"
     Public Shared Lots As String = "Lots"
-    Public Shared NetLots As String = "NetLots"
     Public Shared PLCCY As String = "PLCCY"
-    Public Shared Interest As String = "Interest"
     ''' <summary>
     ''' These four are spelt ByIn and SellOut. They are separate columns from BuyLots, SellLots,
     ''' BuyPrice and SellPrice above.
@@ -27,8 +19,6 @@ Public Class AliasString
     Public Shared SellOutLots As String = "SellOutLots" 'sellout Lots
     Public Shared UnSettledByInLots As String = "UnSettledByInLots"
     Public Shared UnSettledSellOutLots As String = "UnSettledSellOutLots"
-    Public Shared PandL As String = "PandL"
-    Public Shared Pliq As String = "Pliq"
     Public Shared Date_SellOut As String = "Date_SellOut"
     Public Shared Date_ByIn As String = "Date_ByIn"
     Public Shared Price_buy As String = "Price_buy"
@@ -44,8 +34,6 @@ Public Class AliasString
     Public Shared PandLControl As String = "PandLControl"
     Public Shared NowPandLControl As String = "NowPandLControl"
     Public Shared CurrentPriceControl As String = "CurrentPriceControl"
-    Public Shared InDeposit As String = "InDeposit"
-    Public Shared OutDeposit As String = "OutDeposit"
     Public Shared NetAdjust As String = "NetAdjust"
     Public Shared Pliq_Out As String = "Pliq_Out"
     Public Shared Pliq_ByIn As String = "Pliq_ByIn"

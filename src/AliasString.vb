@@ -3,7 +3,7 @@
 ''' matched. The fields are not ReadOnly, so any assignment at run time changes the name for every
 ''' user of the class.
 ''' </summary>
-Public Class AliasString
+Partial Public Class AliasString
     Public Shared InAdjust As String = "InAdjust"
     Public Shared OutAdjust As String = "OutAdjust"
     Public Shared Balance As String = "Balance"

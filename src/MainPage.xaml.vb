@@ -25,6 +25,8 @@ Partial Public Class MainPage
 
         ' 该调用是设计器所必需的。
         InitializeComponent()
+        ' The Settings button shows its own PGsetting, so that instance is the one whose Closed reprices.
+        pgsett = TButton.pgsetting
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         widthT = Application.Current.Host.Content.ActualWidth
@@ -744,13 +746,13 @@ Partial Public Class MainPage
         Dim s As String = MakeLimtOrderResult(m)
         ' SC.IsLimitEvent records which flow sent the request, since one result event serves both.
         Select Case SC.IsLimitEvent
-            Case SC.IsLimiOrderNewOrCanel.LimitOk
+            Case SC.IsLimiOrderNewOrCanel.NewLimitOrder
                 If m.Result = FXMessageG.LimitOrderReturn.OK Then
                     MessageBox.Show(SF.LW.CreateAdvanceLimitOrder(1))
                 End If
-            Case SC.IsLimiOrderNewOrCanel.LimitStop
+            Case SC.IsLimiOrderNewOrCanel.CreateStopLossAndProfit
                 If m.Result = FXMessageG.LimitOrderReturn.OK Then
-                    pglstop.TextBlock1.Text = SF.LW.CreatingLimitOrderIsSuccess(1)
+                    pglimiterforstop.TextBlock1.Text = SF.LW.CreatingLimitOrderIsSuccess(1)
                 End If
 
         End Select
@@ -758,11 +760,11 @@ Partial Public Class MainPage
     Sub LimitType(ByVal m As FXMessageG.CancelLimitResult) Handles myc.CancelLimitResult
 
         Select Case SC.IsLimitEvent
-            Case SC.IsLimiOrderNewOrCanel.LimitCanel
+            Case SC.IsLimiOrderNewOrCanel.DeleteLimit
                 If m.SuccessDeletedReached = FXMessageG.LimitOrderReturn.OK Then
                     MessageBox.Show(SF.LW.DeletingLimitOrderIsSuccess(2))
                 End If
-            Case SC.IsLimiOrderNewOrCanel.StopCanel
+            Case SC.IsLimiOrderNewOrCanel.CanelLimit
                 If m.SuccessDeletedReached = FXMessageG.LimitOrderReturn.OK Then
                     MessageBox.Show(SF.LW.DeletingLimitOrderIsSuccess(2))
                 End If

@@ -12,6 +12,11 @@ Public Class SC
         CanelLimit = 2
         DeleteLimit = 3
     End Enum
+    Public Enum Language
+        SimpleChinese = 0
+        TranditionalChinese = 1
+        English = 2
+    End Enum
     Public Shared FristAddSmallQuoteGrid As Boolean = False
     Public Shared isInReport As Boolean = False
     ''' <summary>

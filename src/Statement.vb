@@ -1,7 +1,7 @@
 Imports Silverlight
 Imports FXClientUDLL
 Imports FXClientUDLL.InfoSys
-Imports SC
+Imports LoginEnter.SC
 
 Public Module Statement
 

@@ -155,8 +155,8 @@ errHand:
     ''' </summary>
     Public Function GetPrice(ByVal Symbol As Integer, ByVal Price As Decimal) As Decimal
         Dim s1, s2 As Integer
-        s1 = Math.Floor(Spead(Symbol) / 2)
-        s2 = Spead(Symbol) - s1
+        s1 = Math.Floor(CharSC.Spead(Symbol) / 2)
+        s2 = CharSC.Spead(Symbol) - s1
         If AskRadioBool Then
             Return AddCurrencyPoint(Symbol, Price, s2)
         Else
@@ -168,7 +168,7 @@ errHand:
     ''' + 2 = 12347, giving 1.2347. DV is an Integer, so Digits above 9 overflow it.
     ''' </summary>
     Public Function AddCurrencyPoint(ByVal cur As Integer, ByVal v As Decimal, ByVal point As Integer) As Decimal
-        Dim DV As Integer = 10 ^ [Digits](cur)
+        Dim DV As Integer = 10 ^ CharSC.Digits(cur)
         v = v * DV
         v = v + point
         Return v / DV
@@ -290,15 +290,15 @@ errHand:
         Dim pr2 As New FXClientUDLL.PriceTickRecord(Nothing)
         ' If the symbol appears more than once, the last match sets the precision, while the first
         ' match picks the spread and digits below.
-        For i = 0 To AllSymbo.Length - 1
-            If AllSymbo(i) = SymBol Then
-                StockChartX1.ScalePrecision = [Digits](i)
+        For i = 0 To CharSC.AllSymbo.Length - 1
+            If CharSC.AllSymbo(i) = SymBol Then
+                StockChartX1.ScalePrecision = CharSC.Digits(i)
             End If
         Next
         ' The symbol must be in AllSymbo. Otherwise i2 ends at AllSymbo.Length, one past the last
         ' index.
-        For i2 = 0 To AllSymbo.Length - 1
-            If AllSymbo(i2) = SymBol Then
+        For i2 = 0 To CharSC.AllSymbo.Length - 1
+            If CharSC.AllSymbo(i2) = SymBol Then
                 Exit For
             End If
 
@@ -335,8 +335,8 @@ errHand:
         Dim i, i2 As Integer
         Dim pr As New FXClientUDLL.PriceRecord(Nothing)
         Dim pr2 As New FXClientUDLL.PriceTickRecord(Nothing)
-        For i = 0 To AllSymbo.Length - 1
-            If AllSymbo(i) = SymBol Then
+        For i = 0 To CharSC.AllSymbo.Length - 1
+            If CharSC.AllSymbo(i) = SymBol Then
                 Exit For
             End If
         Next

@@ -75,11 +75,11 @@ Partial Public Class frmChartIGI
         For I As Integer = 0 To SC.myc.PriceDTI.Rows.Count - 1
             ' For "LLG", only LLGUSD and LLSUSD are listed. "FX" lists every product row. Any
             ' other value leaves the currency list empty.
-            If Me.SC.PGmain.myc.ProductAvaliableName = "LLG" Then
+            If SC.PGmain.myc.ProductAvaliableName = "LLG" Then
                 If SC.myc.PriceDTI.Rows(I)(FXSO.Product.ProductName.Alias) = "LLGUSD" Or SC.myc.PriceDTI.Rows(I)(FXSO.Product.ProductName.Alias) = "LLSUSD" Then
                     CbCurrency.Items.Add(Helper.GetCurrencyDisplay(SC.myc.PriceDTI.Rows(I)(FXSO.Product.ProductName.Alias).ToString))
                 End If
-            ElseIf Me.SC.PGmain.myc.ProductAvaliableName = "FX" Then
+            ElseIf SC.PGmain.myc.ProductAvaliableName = "FX" Then
                 CbCurrency.Items.Add(Helper.GetCurrencyDisplay(SC.myc.PriceDTI.Rows(I)(FXSO.Product.ProductName.Alias).ToString))
             End If
         Next
