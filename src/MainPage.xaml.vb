@@ -244,6 +244,9 @@ Partial Public Class MainPage
         AddHandler PGllg(3).ShowChart, AddressOf ShowChart
         ' Ten slots. BindData fills them from PriceDTI rows 0 to 9, so PriceDTI needs at least ten
         ' rows.
+        For i As Integer = 0 To PGllg.Length - 1
+            PGllg(i).pgdeal = pgdeal
+        Next
         ReDim PGArryQuto(9)
         PGArryQuto(0) = pgarry.SPL1
         PGArryQuto(1) = pgarry.SPL2
@@ -387,7 +390,7 @@ Partial Public Class MainPage
     End Sub
 
 
-    Sub ReflshPandL(ByVal interest As Decimal, ByVal pandl As Decimal)
+    Sub ReflshPandL(ByRef interest As Decimal, ByRef pandl As Decimal)
         Dim iv = SC.CF.GetInterestGroup
         Dim iv2 = SC.CF.GetGroup
         pandl = Nothing
@@ -410,7 +413,7 @@ Partial Public Class MainPage
     End Sub
 
 
-    Sub ReflshPandL(ByVal dr As Silverlight.DataRow, ByRef dt As Silverlight.DataTable, ByRef dt2 As Silverlight.DataTable, ByVal interest As Decimal, ByVal pandl As Decimal)
+    Sub ReflshPandL(ByVal dr As Silverlight.DataRow, ByRef dt As Silverlight.DataTable, ByRef dt2 As Silverlight.DataTable, ByRef interest As Decimal, ByRef pandl As Decimal)
 
         ' The now-price is read for the side opposite the position (Not BuyorSell).
         Dim UQuotation As Decimal = SC.CF.GetBuySellPrice(SC.CF.GetProductIndex(dr(SF.FXSO.Transaction.Product.Alias)), Not dr(SF.FXSO.Transaction.BuyorSell.Alias), dt2)

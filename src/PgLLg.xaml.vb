@@ -11,7 +11,7 @@ Public Class PgLLg
     Public productIndex As Integer
     Public myprice As Decimal
     Public pgdeal As PGDeal
-    Private WithEvents StoryBoardColorBack As Storyboard
+    Private WithEvents StoryBoardColorBack As New Storyboard
     Private Dur As Duration
     Public Property Currency() As String
         Get
