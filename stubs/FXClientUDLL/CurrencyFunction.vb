@@ -391,7 +391,7 @@ Namespace FXClientUDLL
             Dim product As String = CStr(PriceDT.Rows(i)("ProductName")).Trim()
             Dim cross As String = GetCrossProduct(product)
             Dim ci As Integer = GetProductIndex(cross)
-            If cross = "" OrElse ci < 0 OrElse ci = i OrElse product.Length < 6 Then Return amount
+            If cross = "" OrElse ci < 0 OrElse product.Length < 6 Then Return amount
             Dim quote As String = product.Substring(product.Length - 3)
             Dim cp As Decimal = Dec(ProductValue(ci, "Price"))
             If cross.StartsWith(quote, StringComparison.OrdinalIgnoreCase) Then Return amount * cp
