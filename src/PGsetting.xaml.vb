@@ -12,10 +12,9 @@ Partial Public Class PGsetting
 
     Public Sub New()
         InitializeComponent()
-        CbDealType.Items.Add(ISEnumAutoNewPliq.AutoNewPliqtSatus.AutoNewLimit.ToString)
-        CbDealType.Items.Add(ISEnumAutoNewPliq.AutoNewPliqtSatus.Buy.ToString)
-        CbDealType.Items.Add(ISEnumAutoNewPliq.AutoNewPliqtSatus.Sell.ToString)
-        CbDealType.Items.Add(ISEnumAutoNewPliq.AutoNewPliqtSatus.Pliq.ToString)
+        For Each n As String In System.Enum.GetNames(GetType(ISEnumAutoNewPliq.AutoNewPliqtSatus))
+            CbDealType.Items.Add(n)
+        Next
     End Sub
 
     Private Sub PGsetting_Loaded(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles Me.Loaded

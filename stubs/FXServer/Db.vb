@@ -68,14 +68,15 @@ Public Module Db
              C("s.Price", SP.ForeignSellTransaction.Price),
              New Col With {.Expr = "sp.DayCommission + sp.NightCommission", .Name = "Commission", .Type = GetType(Decimal)},
              C("sp.PandL", SP.PandL)})
-        Def("LimitOrderDT", "LimitOrder lo", Fs("lo", L.LimitOrderNumber, L.Product, L.BuyorSell, L.UpperLimit, L.LowerLimit, L.Lots,
+        ' The order tables' columns follow the headers MainPage.BindData gives the client's grids.
+        Def("LimitOrderDT", "LimitOrder lo", Fs("lo", L.LimitOrderNumber, L.Product, L.UpperLimit, L.LowerLimit, L.BuyorSell, L.Lots,
             L.ReachStatus, L.PlaceDate, L.LimitOrderType, L.StopLossLimit, L.StopProfitLimit, L.PliqTransactionNumber))
         Def("OKLimitOrderDT", "LimitOrder lo LEFT JOIN ""Transaction"" t ON t.TransactionNumber = lo.FinalTransactionNumber",
             {C("lo.LimitOrderNumber", L.LimitOrderNumber), C("t.TransactionDate", T.TransactionDate), C("t.Price", T.Price),
              C("lo.Product", L.Product), C("lo.UpperLimit", L.UpperLimit), C("lo.LowerLimit", L.LowerLimit), C("lo.Lots", L.Lots),
              C("lo.LimitOrderType", L.LimitOrderType), C("lo.FinalTransactionNumber", L.FinalTransactionNumber), C("lo.PlaceDate", L.PlaceDate)})
-        Def("CancelLimitOrderDT", "LimitOrder lo", Fs("lo", L.LimitOrderNumber, L.Product, L.BuyorSell, L.UpperLimit, L.LowerLimit, L.Lots,
-            L.ReachStatus, L.UpdateDate, L.LimitOrderType, L.StopProfitLimit, L.StopLossLimit, L.PliqTransactionNumber))
+        Def("CancelLimitOrderDT", "LimitOrder lo", Fs("lo", L.LimitOrderNumber, L.Product, L.UpperLimit, L.LowerLimit, L.BuyorSell, L.Lots,
+            L.ReachStatus, L.UpdateDate, L.LimitOrderType, L.StopLossLimit, L.StopProfitLimit, L.PliqTransactionNumber))
         Def("TodayTransactionDT", """Transaction"" t", Fs("t", T.TransactionNumber, T.TransactionDate, T.Product, T.Lots, T.Price, T.TransactionType))
         Def("MessageDT", "MessageToClient m", AllOf("m", S.MessageToClient))
         Def("Bar", "PriceRecord r", Fs("r", R.PriceDate, R.OpenAsk, R.HighAsk, R.LowAsk, R.CloseAsk, R.OpenBid, R.HighBid, R.LowBid, R.CloseBid))
