@@ -5,8 +5,8 @@ Imports System.Windows.Media.Animation
 Imports System.Windows.Browser
 Partial Public Class LoginOut
     Inherits ChildWindow
-    Public loginin As LoginIn = New LoginIn
-    Public mp As MainPage = New MainPage
+    Public loginin As LoginIn = SC.PGmain.login
+    Public mp As MainPage = SC.PGmain
     Public Sub New()
         InitializeComponent()
     End Sub

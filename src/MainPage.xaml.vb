@@ -210,8 +210,8 @@ Partial Public Class MainPage
                 ' Uses a 24-hour clock, zero-padded, with seconds.
                 pgmgt.TxtDate.Text = CDate(dr(SC.FXSO.MessageToClient.SendDate.Alias)).ToString("yyyy-MM-dd HH:mm:ss")
                 pgmgt.pgcontent = dr(SC.FXSO.MessageToClient.MainText.Alias)
+                Me.Mlistbox.MyList.Items.Add(New ListBoxItem With {.Content = pgmgt})
             End If
-            listitem.Content = pgmgt
         Next
     End Sub
 
@@ -520,7 +520,7 @@ Partial Public Class MainPage
             quote1 = Nothing
             quote2 = Nothing
 
-            ReflshPandL(dr, quote1, quote2)
+            ReflshPandL(quote1, quote2)
             ReflshAccount(quote1, quote2)
             For i As Integer = 0 To myc.NonSettledTransactionDTI.Rows.Count - 1
                 If myc.NonSettledTransactionDTI.Rows(t).Item(SF.FXSO.Transaction.BuyorSell.Alias) Then
@@ -858,10 +858,9 @@ Partial Public Class MainPage
     End Sub
 
     Sub MylistBox_Click() Handles TButton.mylist
-        ' A new message window is created each time, and the listitem filled by ReflshMessage is
-        ' added to it.
+        ' A new message window is created each time, and ReflshMessage fills its list.
         Mlistbox = New PgMymessage
-        Mlistbox.MyList.Items.Add(listitem)
+        ReflshMessage()
 
         Mlistbox.Show()
     End Sub
@@ -875,6 +874,7 @@ Partial Public Class MainPage
 
     Sub ShowChart(ByVal pname As String)
         pgchar.Currency = pname
+        pgchar.setCbCurrencySelectValue(pname)
         pgchar.GetChartGraph()
     End Sub
 End Class

@@ -56,7 +56,9 @@ Public Class TradeSession
                 Dim pr = ProductRow(m.Currency, Group)
                 QuoteProduct = If(pr Is Nothing, Nothing, m.Currency)
                 If pr IsNot Nothing Then QuoteAsk = DealPrice(pr, True) : QuoteBid = DealPrice(pr, False)
+                Log("quote " & User & ": " & m.Currency & If(pr Is Nothing, " refused", " ask " & QuoteAsk & " bid " & QuoteBid))
             ElseIf TypeOf m Is QuoteCancel OrElse TypeOf m Is QuoteTimeOut Then
+                Log("quote " & User & ": " & If(QuoteProduct, "-") & If(TypeOf m Is QuoteCancel, " cancelled", " timed out"))
                 QuoteProduct = Nothing
             ElseIf TypeOf m Is TransactionWantConfirm Then
                 Deal(m)
@@ -200,23 +202,22 @@ Public Class TradeSession
                  End If
              End Sub)
 
+        ' The account rows go first: the client recomputes its Account figures when a position row changes.
         Dim T = S.Transaction, C = S.clientUser
-        PushInsert(User, "TodayTransactionDT", "t.TransactionNumber", n)
         If pos Is Nothing Then
-            PushInsert(User, "NonSettledTransactionDT", "t.TransactionNumber", n)
             PushUpdate(User, "ClientDT", "c.User_id", C.User_id, User, C.MarginRequired)
+            PushInsert(User, "TodayTransactionDT", "t.TransactionNumber", n)
+            PushInsert(User, "NonSettledTransactionDT", "t.TransactionNumber", n)
             Log("deal " & what & " @ " & price & " -> #" & n & " (new)")
         Else
-            If left > 0 Then
-                PushUpdate(User, "NonSettledTransactionDT", "t.TransactionNumber", T.TransactionNumber, pos("TransactionNumber"), T.NonSettledLots)
-            Else
-                PushDelete(User, "NonSettledTransactionDT", T.TransactionNumber.Alias, pos("TransactionNumber"))
-            End If
-            PushInsert(User, "SettledTransactionDT", "sp.rowid", rowid)
             PushUpdate(User, "ClientDT", "c.User_id", C.User_id, User, C.PandL, C.MarginRequired, C.DayCommissionValue, C.NightCommissionValue)
+            PushInsert(User, "SettledTransactionDT", "sp.rowid", rowid)
+            PushInsert(User, "TodayTransactionDT", "t.TransactionNumber", n)
             For Each o In closed
                 PushCancelled(User, o, 0)
             Next
+            PushUpdate(User, "NonSettledTransactionDT", "t.TransactionNumber", T.TransactionNumber, pos("TransactionNumber"), T.NonSettledLots)
+            If left = 0 Then PushDelete(User, "NonSettledTransactionDT", T.TransactionNumber.Alias, pos("TransactionNumber"))
             Log("deal " & what & " @ " & price & " -> #" & n & " (closes " & pos("TransactionNumber") & ", " & left & " left)")
         End If
         Send(New TransactionDealByDealerClient With {.Result = TransactionReturn.OK, .TransactionNumber = n, .Product = m.Currency, .Price = price, .BuyOrSell = buy, .Lots = lots})
