@@ -85,8 +85,8 @@ INSERT INTO GroupSetting VALUES
   ('A', 'USDCAD', 5, 0.1, 50, 0.1, 500, 10, 10, 1, 1, 1, 1),
   ('A', 'EURGBP', 4, 0.1, 30, 0.1, 400, 10, 10, 1, 1, 1, 1),
   ('A', 'NZDUSD', 5, 0.1, 30, 0.1, 500, 10, 10, 1, 1, 1, 1),
-  ('A', 'LLGUSD', 50, 1, 20, 1, 5000, 100, 100, 1, 1, 1, 1),
-  ('A', 'LLSUSD', 40, 1, 20, 1, 3000, 50, 50, 1, 1, 1, 1),
+  ('A', 'LLGUSD', 50, 0.1, 50, 0.1, 5000, 100, 100, 1, 1, 1, 1),
+  ('A', 'LLSUSD', 40, 0.1, 50, 0.1, 3000, 50, 50, 1, 1, 1, 1),
   ('A', 'LKGRMB', 80, 1, 10, 1, 3000, 80, 80, 1, 0, 1, 0);
 INSERT INTO GroupSetting SELECT 'B', ProductName, Spread + (Spread + 1) / 2, MinLotsPerDeal, MaxLots / 2, LotsMultiplier,
   LimitOrderMaxAcceptRange, LimitOrderMinAcceptRange * 2, StopLimitAcceptRange * 2, AllowLimitOrder, 0,
