@@ -8,17 +8,9 @@ Public Class DealTests
     Private Shared ReadOnly T As Transaction_ = SF.FXSO.Transaction
     Private Shared ReadOnly L As LimitOrder = SF.FXSO.LimitOrder
 
-    Private Shared Function Rows(ByVal grid As DataGrid) As List(Of Object)
-        Return CType(grid.ItemsSource, IEnumerable).Cast(Of Object).ToList()
-    End Function
-
-    Private Shared Function Cell(ByVal item As Object, ByVal column As String) As Object
-        Return ComponentModel.TypeDescriptor.GetProperties(item)(column).GetValue(item)
-    End Function
-
     ''' <summary>Whether the grid has a row whose column holds n.</summary>
     Private Shared Function Shows(ByVal w As World, ByVal grid As String, ByVal column As String, ByVal n As Long) As Boolean
-        Return Rows(w.Find(Of DataGrid)(grid)).Any(Function(i) CLng(Cell(i, column)) = n)
+        Return World.Rows(w.Find(Of DataGrid)(grid)).Any(Function(i) CLng(World.Cell(i, column)) = n)
     End Function
 
     Private Shared Function RowOf(ByVal dt As Silverlight.DataTable, ByVal column As String, ByVal n As Long) As Silverlight.DataRow
@@ -44,7 +36,7 @@ Public Class DealTests
     End Sub
 
     Private Shared Function Account(ByVal w As World, ByVal column As String) As Decimal
-        Return CDec(Cell(Rows(w.Find(Of DataGrid)("UserAge")).Single(), column))
+        Return CDec(World.Cell(World.Rows(w.Find(Of DataGrid)("UserAge")).Single(), column))
     End Function
 
     <Fact>
@@ -129,7 +121,7 @@ Public Class DealTests
             Dim sp As Silverlight.DataRow = settled.Rows(settled.Rows.Count - 1)
             Assert.Equal(n, CLng(sp(If(buy, SF.FXSO.SettledPosition.BuyTransactionNumber, SF.FXSO.SettledPosition.SellTransactionNumber).Alias)))
             Assert.Equal(lots, CDec(sp(SF.FXSO.SettledPosition.Lots.Alias)))
-            Assert.Equal(settled.Rows.Count, Rows(w.Find(Of DataGrid)("SettledCTransaction")).Count)
+            Assert.Equal(settled.Rows.Count, World.Rows(w.Find(Of DataGrid)("SettledCTransaction")).Count)
             Assert.Equal(pandl + CDec(sp(SF.FXSO.SettledPosition.PandL.Alias)), Account(w, "PandL"))
             Assert.Equal(CDec(SC.myc.ClientDT.Rows(0)(SF.FXSO.clientUser.MarginRequired.Alias)), Account(w, "MarginRequired"))
             Assert.True(Account(w, "MarginRequired") < margin)
@@ -168,7 +160,7 @@ Public Class DealTests
             w.Run("set TextBox1 " & level.ToString(fmt), "click OKButton")
             Assert.True(w.WaitFor(Function() w.Find(Of TextBlock)("TextBlock1").Text = SF.LW.CreatingLimitOrderIsSuccess(1)))
             Assert.Equal(level, CDec(dr(AliasString.StopLoss)))
-            Assert.Equal(level, CDec(Cell(Rows(w.Find(Of DataGrid)("NonSettled2"))(k), AliasString.StopLoss)))
+            Assert.Equal(level, CDec(World.Cell(World.Rows(w.Find(Of DataGrid)("NonSettled2"))(k), AliasString.StopLoss)))
             Dim stopNumber As Long = dr(T.StopLossLimitNumber.Alias)
             Assert.Equal(n, CLng(RowOf(orders, L.LimitOrderNumber.Alias, stopNumber)(L.PliqTransactionNumber.Alias)))
 

@@ -9,50 +9,42 @@ Imports Xunit
 ''' <summary>The main screen's figures, quotes and connection state (issue 11, jobs 4 to 6).</summary>
 Public Class MainScreenTests
 
-    Private Shared Function Rows(ByVal grid As DataGrid) As List(Of Object)
-        Return CType(grid.ItemsSource, IEnumerable).Cast(Of Object).ToList()
-    End Function
-
-    Private Shared Function Cell(ByVal item As Object, ByVal column As String) As Object
-        Return ComponentModel.TypeDescriptor.GetProperties(item)(column).GetValue(item)
-    End Function
-
     <Fact>
     Public Sub MainScreenShowsDemosPositionsOrdersAndAccountFigures()
         Using w As New World
             w.Login()
             Dim open As Silverlight.DataTable = SC.myc.NonSettledTransactionDTI
-            Dim grid As List(Of Object) = Rows(w.Find(Of DataGrid)("NonSettled2"))
+            Dim grid As List(Of Object) = World.Rows(w.Find(Of DataGrid)("NonSettled2"))
             Assert.True(grid.Count > 0)
             Assert.Equal(open.Rows.Count, grid.Count)
             Dim interest As Decimal = 0
             For Each item As Object In grid
-                Assert.Equal("demo", CStr(Cell(item, SF.FXSO.Transaction.User_id.Alias)))
-                Dim buy As Boolean = Cell(item, SF.FXSO.Transaction.BuyorSell.Alias)
-                Assert.Equal(If(buy, "Sell", "Buy"), CStr(Cell(item, AliasString.Pliq)))
-                Assert.NotEqual(DBNull.Value, Cell(item, AliasString.PandL))
-                Assert.NotEqual(DBNull.Value, Cell(item, AliasString.NowPrice))
-                interest += Cell(item, AliasString.Interest)
+                Assert.Equal("demo", CStr(World.Cell(item, SF.FXSO.Transaction.User_id.Alias)))
+                Dim buy As Boolean = World.Cell(item, SF.FXSO.Transaction.BuyorSell.Alias)
+                Assert.Equal(If(buy, "Sell", "Buy"), CStr(World.Cell(item, AliasString.Pliq)))
+                Assert.NotEqual(DBNull.Value, World.Cell(item, AliasString.PandL))
+                Assert.NotEqual(DBNull.Value, World.Cell(item, AliasString.NowPrice))
+                interest += World.Cell(item, AliasString.Interest)
             Next
             Assert.NotEqual(0D, interest)
-            Assert.Equal(SC.myc.SettledTransactionDTI.Rows.Count, Rows(w.Find(Of DataGrid)("SettledCTransaction")).Count)
-            Assert.Equal(SC.myc.LimitOrderDTI.Rows.Count, Rows(w.Find(Of DataGrid)("NewLimter")).Count)
-            Assert.Equal(SC.myc.OKLimitOrderDTI.Rows.Count, Rows(w.Find(Of DataGrid)("OrderLimit")).Count)
-            Assert.Equal(SC.myc.CancelLimitOrderDT.Rows.Count, Rows(w.Find(Of DataGrid)("CanelLimit")).Count)
-            Assert.Equal(SC.myc.TodayTransactionDTI.Rows.Count, Rows(w.Find(Of DataGrid)("TodayOrder")).Count)
-            Assert.Equal(open.Rows.Count, Rows(w.Find(Of DataGrid)("NonSettledCount")).Count)
+            Assert.Equal(SC.myc.SettledTransactionDTI.Rows.Count, World.Rows(w.Find(Of DataGrid)("SettledCTransaction")).Count)
+            Assert.Equal(SC.myc.LimitOrderDTI.Rows.Count, World.Rows(w.Find(Of DataGrid)("NewLimter")).Count)
+            Assert.Equal(SC.myc.OKLimitOrderDTI.Rows.Count, World.Rows(w.Find(Of DataGrid)("OrderLimit")).Count)
+            Assert.Equal(SC.myc.CancelLimitOrderDT.Rows.Count, World.Rows(w.Find(Of DataGrid)("CanelLimit")).Count)
+            Assert.Equal(SC.myc.TodayTransactionDTI.Rows.Count, World.Rows(w.Find(Of DataGrid)("TodayOrder")).Count)
+            Assert.Equal(open.Rows.Count, World.Rows(w.Find(Of DataGrid)("NonSettledCount")).Count)
 
             Dim client As Silverlight.DataRow = SC.myc.ClientDT.Rows(0)
             Dim realised As Decimal = 0
             For i As Integer = 0 To SC.myc.SettledTransactionDTI.Rows.Count - 1
                 realised += SC.myc.SettledTransactionDTI.Rows(i)(SF.FXSO.SettledPosition.PandL.Alias)
             Next
-            Dim account As Object = Rows(w.Find(Of DataGrid)("UserAge")).Single()
-            Assert.Equal(CDec(client(SF.FXSO.clientUser.PreBalance.Alias)), CDec(Cell(account, "PreBalance")))
-            Assert.Equal(CDec(client(SF.FXSO.clientUser.InDeposit.Alias) - client(SF.FXSO.clientUser.OutDeposit.Alias)), CDec(Cell(account, "Deposit")))
-            Assert.Equal(CDec(client(SF.FXSO.clientUser.MarginRequired.Alias)), CDec(Cell(account, "MarginRequired")))
-            Assert.Equal(Math.Round(interest, 2), CDec(Cell(account, "Interest")))
-            Assert.Equal(Math.Round(realised, 2), CDec(Cell(account, "PandL")))
+            Dim account As Object = World.Rows(w.Find(Of DataGrid)("UserAge")).Single()
+            Assert.Equal(CDec(client(SF.FXSO.clientUser.PreBalance.Alias)), CDec(World.Cell(account, "PreBalance")))
+            Assert.Equal(CDec(client(SF.FXSO.clientUser.InDeposit.Alias) - client(SF.FXSO.clientUser.OutDeposit.Alias)), CDec(World.Cell(account, "Deposit")))
+            Assert.Equal(CDec(client(SF.FXSO.clientUser.MarginRequired.Alias)), CDec(World.Cell(account, "MarginRequired")))
+            Assert.Equal(Math.Round(interest, 2), CDec(World.Cell(account, "Interest")))
+            Assert.Equal(Math.Round(realised, 2), CDec(World.Cell(account, "PandL")))
         End Using
     End Sub
 

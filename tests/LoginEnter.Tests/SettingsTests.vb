@@ -10,7 +10,7 @@ Public Class SettingsTests
         Using w As New World
             w.Login()
             Dim row As Silverlight.DataRow = SC.myc.ClientDT.Rows(0)
-            Dim lots As String = SettingLotsAlias()
+            Dim lots As String = SF.FXSO.clientUser.SettingDealLots.Alias
             w.Run("click TButton.Button2")
             Assert.Contains("[window] Settings", w.Printed())
             Assert.Equal(CDec(row(lots)), CDec(w.Find(Of TextBox)("TxtDealLots").Text))
@@ -27,8 +27,4 @@ Public Class SettingsTests
             Assert.Equal(chosen, CDec(row(lots)))
         End Using
     End Sub
-
-    Private Shared Function SettingLotsAlias() As String
-        Return SF.FXSO.clientUser.SettingDealLots.Alias
-    End Function
 End Class

@@ -77,6 +77,16 @@ Public Class World
         Return CType(Host.Find(name), T)
     End Function
 
+    ''' <summary>The items a data grid shows.</summary>
+    Public Shared Function Rows(ByVal grid As DataGrid) As List(Of Object)
+        Return CType(grid.ItemsSource, IEnumerable).Cast(Of Object).ToList()
+    End Function
+
+    ''' <summary>A cell of a data-grid item, read the way the grid's columns read it.</summary>
+    Public Shared Function Cell(ByVal item As Object, ByVal column As String) As Object
+        Return ComponentModel.TypeDescriptor.GetProperties(item)(column).GetValue(item)
+    End Function
+
     Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
         Return Dispatcher.Main.RunUntil(condition, seconds)
     End Function
