@@ -19,8 +19,6 @@ Namespace FXClientUDLL
         Private ReadOnly InterestGroupDT As DataTable()
         Private ReadOnly InterestGroupName As String()
         Private ReadOnly ClientDT As DataTable
-        Private ReadOnly SpecialCaseGroupSettingDT As DataTable()
-        Private ReadOnly SpecialCaseGroupSettingName As String()
 
         ' Columns of an open-position row: the Transaction aliases.
         Private Shared ReadOnly Property TProduct() As String
@@ -58,8 +56,6 @@ Namespace FXClientUDLL
             Me.InterestGroupDT = If(InterestGroupDT, New DataTable() {})
             Me.InterestGroupName = If(InterestGroupName, New String() {})
             Me.ClientDT = ClientDT
-            Me.SpecialCaseGroupSettingDT = If(SpecialCaseGroupSettingDT, New DataTable() {})
-            Me.SpecialCaseGroupSettingName = If(SpecialCaseGroupSettingName, New String() {})
         End Sub
 
 #Region "Products and prices"
@@ -187,6 +183,17 @@ Namespace FXClientUDLL
             Dim i As Integer = GetProductIndex(dr(TProduct))
             If i < 0 Then Return 0
             Return PositionPandL(i, dr, Dec(ProductValue(i, "Price")))
+        End Function
+
+        ''' <summary>
+        ''' P&L of lots of product i bought (isBuy) or sold at openPrice and closed at closePrice: (close - open)
+        ''' x lots x contract size, negated for a sell, in account currency. The server settles deals with it.
+        ''' </summary>
+        Public Function PandL(ByVal i As Integer, ByVal isBuy As Boolean, ByVal openPrice As Decimal, ByVal closePrice As Decimal, ByVal lots As Decimal) As Decimal
+            Dim diff As Decimal = closePrice - openPrice
+            If Not isBuy Then diff = -diff
+            Dim size As Decimal = Dec(ProductValue(i, "ContractSize"))
+            Return Math.Round(ToAccountCurrency(i, diff * lots * size), 2)
         End Function
 
         ''' <summary>
@@ -376,10 +383,7 @@ Namespace FXClientUDLL
 
 #Region "Helpers"
         Private Function PositionPandL(ByVal i As Integer, ByVal dr As DataRow, ByVal closePrice As Decimal) As Decimal
-            Dim diff As Decimal = closePrice - Dec(dr(TPrice))
-            If Not Bool(dr(TBuyorSell)) Then diff = -diff
-            Dim size As Decimal = Dec(ProductValue(i, "ContractSize"))
-            Return Math.Round(ToAccountCurrency(i, diff * Dec(dr(TLots)) * size), 2)
+            Return PandL(i, Bool(dr(TBuyorSell)), Dec(dr(TPrice)), closePrice, Dec(dr(TLots)))
         End Function
 
         ''' <summary>
@@ -427,17 +431,13 @@ Namespace FXClientUDLL
             Return PriceDT.Rows(i)(column)
         End Function
 
-        ''' <summary>The group's row for product i: the row naming the product, else row i.</summary>
+        ''' <summary>The group's row for product i: the row naming the product.</summary>
         Private Function GroupValue(ByVal group As DataTable, ByVal i As Integer, ByVal column As String) As Object
             If group Is Nothing OrElse PriceDT Is Nothing OrElse i < 0 OrElse i >= PriceDT.Rows.Count Then Return DBNull.Value
             Dim product As Object = PriceDT.Rows(i)("ProductName")
-            If group.Columns.Contains("ProductName") Then
-                For Each r As DataRow In group.Rows
-                    If SameText(r("ProductName"), product) Then Return r(column)
-                Next
-                Return DBNull.Value
-            End If
-            If i < group.Rows.Count Then Return group.Rows(i)(column)
+            For Each r As DataRow In group.Rows
+                If SameText(r("ProductName"), product) Then Return r(column)
+            Next
             Return DBNull.Value
         End Function
 

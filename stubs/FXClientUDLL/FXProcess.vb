@@ -62,7 +62,7 @@ Namespace FXClientUDLL
         Private NextId As Integer
         Private ReadOnly Pending As New ConcurrentDictionary(Of Integer, PendingQuery)
         ''' <summary>Seconds Query waits for the answer.</summary>
-        Public TimeoutSeconds As Integer = 30
+        Private Const TimeoutSeconds As Integer = 30
 
         Private Class PendingQuery
             Public ReadOnly Done As New ManualResetEventSlim(False)
@@ -73,22 +73,14 @@ Namespace FXClientUDLL
             Me.Owner = owner
         End Sub
 
-        ''' <summary>The SQL text and parameters Query would send (for checks).</summary>
-        Public Function GenerateSql(ByVal sel As ISSelectArray, ByVal where As ISExpression, Optional ByVal orderBy As ISExpressionArray = Nothing, Optional ByVal groupBy As ISExpressionArray = Nothing, Optional ByRef params As List(Of Object) = Nothing) As String
+        Public Function Query(ByVal sel As ISSelectArray, ByVal where As ISExpression, Optional ByVal orderBy As ISExpressionArray = Nothing, Optional ByVal groupBy As ISExpressionArray = Nothing) As DataTable
             Dim b As New ISSqlBuilder
             Dim sql = b.SelectSql(sel, where, orderBy, groupBy)
-            params = b.Params
-            Return sql
-        End Function
-
-        Public Function Query(ByVal sel As ISSelectArray, ByVal where As ISExpression, Optional ByVal orderBy As ISExpressionArray = Nothing, Optional ByVal groupBy As ISExpressionArray = Nothing) As DataTable
-            Dim params As List(Of Object) = Nothing
-            Dim sql = GenerateSql(sel, where, orderBy, groupBy, params)
             Dim id = Interlocked.Increment(NextId)
             Dim p As New PendingQuery
             Pending(id) = p
             Try
-                If Not Owner.Send(Wire.QueryFrame(id, sql, params)) Then Throw New InvalidOperationException("Not connected to the server.")
+                If Not Owner.Send(Wire.QueryFrame(id, sql, b.Params)) Then Throw New InvalidOperationException("Not connected to the server.")
                 If Not p.Done.Wait(TimeSpan.FromSeconds(TimeoutSeconds)) Then Throw New TimeoutException("The server did not answer the query.")
             Finally
                 Pending.TryRemove(id, Nothing)
@@ -144,16 +136,13 @@ Namespace FXClientUDLL
         Public Event NewLimitOrderResult(ByVal m As FXMessageG.NewLimitOrderResult)
         Public Event CancelLimitResult(ByVal m As FXMessageG.CancelLimitResult)
 
-        Public ReadOnly MyISystem As ISystem
-
         ''' <summary>
         ''' Connects to the first reachable address of IPAddressString (from FirstTry; all of them when TryAllIP) at port,
-        ''' then logs in with UserName/Password. HTTPAddress, HTTPAddressList, EncryptOrNot and KeepTables are accepted
-        ''' for the callers and not used.
+        ''' then logs in with UserName/Password. HTTPAddress, MyISystem, HTTPAddressList, EncryptOrNot and KeepTables
+        ''' are accepted for the callers and not used.
         ''' </summary>
         Public Sub New(ByVal IPAddressString() As String, ByVal port As Integer, ByVal FirstTry As Integer, ByVal TryAllIP As Boolean, ByVal HTTPAddress As String, ByVal UserName As String, ByVal Password As String, ByVal CurrentForm As System.Windows.Controls.Control, ByVal MyISystem As ISystem, ByVal HTTPAddressList As String(), ByVal EncryptOrNot As Boolean, ByVal KeepTables As Boolean)
             MyBase.New(IPAddressString, port, FirstTry, TryAllIP, UserName, Password, CurrentForm)
-            Me.MyISystem = MyISystem
         End Sub
 
         Protected Overrides Sub OnMessage(ByVal m As Object, ByVal f As JsonObject)
@@ -180,11 +169,9 @@ Namespace FXClientUDLL
         Public Event CorrectVersion(ByVal m As SystemMessageGroup.CorrectVersion)
         Public Event RemoveAllPriceSuccess(ByVal m As FXMessageG.RemoveAllPriceSuccess)
 
-        Public ReadOnly MyISystem As ISystem
-
+        ''' <summary>Connects to the first reachable address; HTTPAddress, MyISystem and EncryptOrNot are not used.</summary>
         Public Sub New(ByVal IPAddressString() As String, ByVal port As Integer, ByVal HTTPAddress As String, ByVal InterfaceControl As System.Windows.Controls.Control, ByVal MyISystem As ISystem, ByVal EncryptOrNot As Boolean)
             MyBase.New(IPAddressString, port, 0, True, InterfaceControl)
-            Me.MyISystem = MyISystem
         End Sub
 
         ''' <summary>Forgets every price table received so far (row changes for them are then ignored). UI thread.</summary>

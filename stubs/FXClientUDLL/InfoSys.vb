@@ -27,20 +27,28 @@ Namespace FXClientUDLL.InfoSys
     End Enum
 
     ''' <summary>
-    ''' Collects the parameters and the tables (and views) an SQL text refers to. Inline = True writes the values
-    ''' as SQL literals instead (ISView.Generate, which returns plain text).
+    ''' Collects the parameters and the tables (and views) an SQL text refers to. A view's SQL (ISView.Generate) is
+    ''' built while Outer is the builder of the query using the view, and adds its values to that query's parameters.
     ''' </summary>
     Public Class ISSqlBuilder
-        Public ReadOnly Params As New List(Of Object)
-        Public Inline As Boolean
+        Public ReadOnly Params As List(Of Object)
+        <ThreadStatic> Friend Shared Outer As ISSqlBuilder
         Private ReadOnly Tables As New List(Of ISTable)
         Private ReadOnly Views As New List(Of ISView)
+
+        Public Sub New()
+            Params = New List(Of Object)
+        End Sub
+
+        Friend Sub New(ByVal params As List(Of Object))
+            Me.Params = params
+        End Sub
 
         Public Shared Function Q(ByVal name As String) As String
             Return """" & name.Replace("""", """""") & """"
         End Function
 
-        ''' <summary>A value (DBNull/Nothing, String, number, Boolean, Date) as a parameter or literal.</summary>
+        ''' <summary>A value (DBNull/Nothing, String, number, Boolean, Date) as a parameter.</summary>
         Public Function Value(ByVal v As Object) As String
             If TypeOf v Is Boolean Then v = If(CBool(v), 1L, 0L)
             If TypeOf v Is Date Then
@@ -48,11 +56,6 @@ Namespace FXClientUDLL.InfoSys
                 v = If(d.TimeOfDay = TimeSpan.Zero, d.ToString("yyyy-MM-dd", CultureInfo.InvariantCulture), d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture))
             End If
             If v Is Nothing Then v = DBNull.Value
-            If Inline Then
-                If v Is DBNull.Value Then Return "NULL"
-                If TypeOf v Is String Then Return "'" & CStr(v).Replace("'", "''") & "'"
-                Return Convert.ToString(v, CultureInfo.InvariantCulture)
-            End If
             Params.Add(v)
             Return "@p" & (Params.Count - 1).ToString()
         End Function
@@ -92,9 +95,15 @@ Namespace FXClientUDLL.InfoSys
                     parts.Add(s)
                 End If
             Next
-            For Each v In Views
-                parts.Add("(" & v.Generate(DatabaseVersion.SQLite) & ") AS " & Q(v.Alias))
-            Next
+            Dim prev = Outer
+            Outer = Me
+            Try
+                For Each v In Views
+                    parts.Add("(" & v.Generate(DatabaseVersion.SQLite) & ") AS " & Q(v.Alias))
+                Next
+            Finally
+                Outer = prev
+            End Try
             If parts.Count = 0 Then Return ""
             Return " FROM " & String.Join(", ", parts)
         End Function
@@ -512,7 +521,7 @@ Namespace FXClientUDLL.InfoSys
         End Property
     End Class
 
-    ''' <summary>A named sub-select (select, where, order, group); Generate gives its SQL with the values inline.</summary>
+    ''' <summary>A named sub-select (select, where, order, group); Generate gives its SQL, its values as parameters of the query using the view.</summary>
     Public Class ISView
         Public [Alias] As String
         Public ViewFields As New ISViewFieldArray
@@ -543,7 +552,7 @@ Namespace FXClientUDLL.InfoSys
         End Function
 
         Public Overridable Function Generate(ByVal v As DatabaseVersion) As String
-            Dim b As New ISSqlBuilder With {.Inline = True}
+            Dim b As New ISSqlBuilder(If(ISSqlBuilder.Outer Is Nothing, New List(Of Object), ISSqlBuilder.Outer.Params))
             Return b.SelectSql(Selects, Where, OrderBy, GroupBy)
         End Function
     End Class

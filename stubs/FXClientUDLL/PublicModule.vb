@@ -70,7 +70,6 @@ Namespace FXClientUDLL
             Dim an = a Is Nothing OrElse a Is DBNull.Value
             Dim bn = b Is Nothing OrElse b Is DBNull.Value
             If an OrElse bn Then Return If(an, 0, 1) - If(bn, 0, 1)
-            If IsNumeric(a) AndAlso IsNumeric(b) AndAlso Not TypeOf a Is String AndAlso Not TypeOf b Is String Then Return Convert.ToDecimal(a).CompareTo(Convert.ToDecimal(b))
             If TypeOf a Is Date AndAlso TypeOf b Is Date Then Return CDate(a).CompareTo(CDate(b))
             If IsNumeric(a) AndAlso IsNumeric(b) Then Return Convert.ToDecimal(a).CompareTo(Convert.ToDecimal(b))
             Return String.CompareOrdinal(Convert.ToString(a), Convert.ToString(b))

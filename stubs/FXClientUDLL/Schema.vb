@@ -211,7 +211,7 @@ Namespace FXClientUDLL
         Public ReadOnly SystemDate, TransactionNumber, NonSettledLots, Price, Interest, FloatPandL As ISField
         Public ReadOnly ForeignTransaction As Transaction_
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("TransactionNonSettledHistory", Nothing, "", Nothing, Nothing)
             SystemDate = F("SystemDate", GetType(Date), "TransactionNonSettledHistorySystemDate", True)
             TransactionNumber = F("TransactionNumber", GetType(Long), "TransactionNonSettledHistoryTransactionNumber")
@@ -228,7 +228,7 @@ Namespace FXClientUDLL
         Public ReadOnly BuyTransactionNumber, SellTransactionNumber, BuyOrSellLater, Lots, LotsEndPrice, DayCommission, NightCommission, PandL, SystemDate As ISField
         Public ReadOnly ForeignBuyTransaction, ForeignSellTransaction As Transaction_
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("SettledPosition", Nothing, "", Nothing, Nothing)
             BuyTransactionNumber = F("BuyTransactionNumber", GetType(Long))
             SellTransactionNumber = F("SellTransactionNumber", GetType(Long))
@@ -335,7 +335,7 @@ Namespace FXClientUDLL
         Public ReadOnly User_id, SystemDate, Agent, PreBalance, InDeposit, OutDeposit, NetAdjust, PandL, Interest, FloatingPandL, DayCommissionValue, NightCommissionValue, MarginRequired As ISField
         Public ReadOnly ForeignClientUser As ClientUser
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("ClientUserHistory", Nothing, "", Nothing, Nothing)
             User_id = F("User_id", GetType(String))
             SystemDate = F("SystemDate", GetType(Date), , True)
@@ -358,7 +358,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly ProductName, Seq, Digit, Price, High, Low, ContractSize, CrossProduct, AllowDeal, BackOfficeAllowDeal, AllowLimitOrder, AllowAdvancedLimitOrder, AllowOneDayLimitOrder, AllowOneWeekLimitOrder, TimeOut, Safe, MarginPerLot As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("Product", Nothing, "", Nothing, Nothing)
             ProductName = F("ProductName", GetType(String))
             Seq = F("Seq", GetType(Integer))
@@ -384,7 +384,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly GroupName, ProductName, Spread, MinLotsPerDeal, MaxLots, LotsMultiplier, LimitOrderMaxAcceptRange, LimitOrderMinAcceptRange, StopLimitAcceptRange, AllowLimitOrder, AllowAdvancedLimitOrder, AllowOneDayLimitOrder, AllowOneWeekLimitOrder As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("GroupSetting", Nothing, "", Nothing, Nothing)
             GroupName = F("GroupName", GetType(String))
             ProductName = F("ProductName", GetType(String))
@@ -406,7 +406,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly InterestGroupName, ProductName, BuyInterest, SellInterest As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("InterestGroupSetting", Nothing, "", Nothing, Nothing)
             InterestGroupName = F("InterestGroupName", GetType(String))
             ProductName = F("ProductName", GetType(String))
@@ -419,7 +419,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly GroupName, ProductName As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("ProductAvaliableGroupSetting", Nothing, "", Nothing, Nothing)
             GroupName = F("GroupName", GetType(String))
             ProductName = F("ProductName", GetType(String))
@@ -430,7 +430,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly SystemDate, LimitOrderAvaliable, AdvanceLimitOrderAvaliable, OneDayLimitOrderAvaliable, OneWeekLimitOrderAvaliable As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("SystemSetting", Nothing, "", Nothing, Nothing)
             SystemDate = F("SystemDate", GetType(Date), , True)
             LimitOrderAvaliable = F("LimitOrderAvaliable", GetType(Boolean))
@@ -444,7 +444,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly MessageNumber, User_id, Subject, SendDate, MainText As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("MessageToClient", Nothing, "", Nothing, Nothing)
             MessageNumber = F("MessageNumber", GetType(Long))
             User_id = F("User_id", GetType(String))
@@ -458,7 +458,7 @@ Namespace FXClientUDLL
         Inherits ISTable
         Public ReadOnly Product, BuyLots, SellLots, NetLots, CutPrice As ISField
 
-        Public Sub New(Optional ByVal parent As ISTable = Nothing)
+        Public Sub New()
             MyBase.New("MarginCutLots", Nothing, "", Nothing, Nothing)
             Product = F("Product", GetType(String))
             BuyLots = F("BuyLots", GetType(Decimal))

@@ -184,7 +184,7 @@ Namespace SocketManagedU
 
         Public Function TypeFromName(ByVal name As String) As Type
             Select Case name
-                Case "Decimal", "Double" : Return GetType(Decimal)
+                Case "Decimal" : Return GetType(Decimal)
                 Case "Int32" : Return GetType(Integer)
                 Case "Int64" : Return GetType(Long)
                 Case "Boolean" : Return GetType(Boolean)
@@ -197,7 +197,6 @@ Namespace SocketManagedU
 #Region "Values"
         Public Function ToJson(ByVal v As Object) As JsonNode
             If v Is Nothing OrElse v Is DBNull.Value Then Return Nothing
-            If TypeOf v Is JsonNode Then Return CType(v, JsonNode)
             If TypeOf v Is String Then Return JsonValue.Create(CStr(v))
             If TypeOf v Is Boolean Then Return JsonValue.Create(CBool(v))
             If TypeOf v Is Date Then Return JsonValue.Create(CDate(v).ToString("yyyy-MM-ddTHH:mm:ss", Inv))
@@ -242,11 +241,6 @@ Namespace SocketManagedU
                 End Select
                 Return e.ToString()
             End If
-            Dim s As String = Nothing, b As Boolean, n As Long, d As Decimal
-            If v.TryGetValue(Of String)(s) Then Return s
-            If v.TryGetValue(Of Boolean)(b) Then Return b
-            If v.TryGetValue(Of Long)(n) Then Return n
-            If v.TryGetValue(Of Decimal)(d) Then Return d
             Return v.ToJsonString()
         End Function
 

@@ -234,20 +234,22 @@ Public Module Db
         Return t.AddTicks(-(t.Ticks Mod TimeSpan.TicksPerSecond))
     End Function
 
-    ''' <summary>Product, its calculation figures and the group's setting for it (Nothing if unknown).</summary>
+    ''' <summary>Product's switches, safe range and margin, and the group's setting for it (Nothing if unknown).</summary>
     Public Function ProductRow(ByVal product As String, ByVal group As String) As DataRow
-        Dim d = Query(Cn, "SELECT p.Price, p.Digit, p.AllowDeal, p.BackOfficeAllowDeal, p.AllowLimitOrder AS PAllowLimit, " &
+        Dim d = Query(Cn, "SELECT p.AllowDeal, p.BackOfficeAllowDeal, p.AllowLimitOrder AS PAllowLimit, " &
             "p.AllowAdvancedLimitOrder AS PAllowAdvanced, p.AllowOneDayLimitOrder AS PAllowOneDay, p.AllowOneWeekLimitOrder AS PAllowOneWeek, " &
-            "p.Safe, p.MarginPerLot, c.Point, c.ContractSize, c.Rate, g.* FROM Product p JOIN ProductCalc c ON c.ProductName = p.ProductName " &
+            "p.Safe, p.MarginPerLot, g.* FROM Product p " &
             "JOIN GroupSetting g ON g.ProductName = p.ProductName AND g.GroupName = @p1 WHERE p.ProductName = @p0", product, group)
         Return If(d.Rows.Count = 0, Nothing, d.Rows(0))
     End Function
 
-    ''' <summary>Dealing price of a product row: source price with the spread split as the chart does (odd point on the ask).</summary>
-    Public Function DealPrice(ByVal pr As DataRow, ByVal buy As Boolean) As Decimal
-        Dim sp As Integer = pr("Spread")
-        Dim p As Decimal = If(buy, pr("Price") + (sp - sp \ 2) * pr("Point"), pr("Price") - (sp \ 2) * pr("Point"))
-        Return Math.Round(p, CInt(pr("Digit")))
+    ''' <summary>
+    ''' The client library's price, spread and P&L calculations over the current prices and the group's settings,
+    ''' the same tables the client gets at login.
+    ''' </summary>
+    Public Function Calc(ByVal group As String) As CurrencyFunction
+        Return New CurrencyFunction(Load("SourcePriceDT", "ORDER BY p.Seq"), Load("SystemSettingDT", ""), Nothing, Nothing,
+            Load("Group", "WHERE g.GroupName = @p0 ORDER BY p.Seq", group), Nothing, Nothing, Nothing, Nothing, Nothing)
     End Function
 
     Public Sub Log(ByVal s As String)

@@ -53,9 +53,9 @@ Public Class TradeSession
             ElseIf Not Sessions.Contains(Me) Then
                 Return
             ElseIf TypeOf m Is StartQuote Then
-                Dim pr = ProductRow(m.Currency, Group)
+                Dim pr = ProductRow(m.Currency, Group), cf = Calc(Group), i = cf.GetProductIndex(m.Currency)
                 QuoteProduct = If(pr Is Nothing, Nothing, m.Currency)
-                If pr IsNot Nothing Then QuoteAsk = DealPrice(pr, True) : QuoteBid = DealPrice(pr, False)
+                If pr IsNot Nothing Then QuoteAsk = cf.GetBuySellPrice(i, True) : QuoteBid = cf.GetBuySellPrice(i, False)
                 Log("quote " & User & ": " & m.Currency & If(pr Is Nothing, " refused", " ask " & QuoteAsk & " bid " & QuoteBid))
             ElseIf TypeOf m Is QuoteCancel OrElse TypeOf m Is QuoteTimeOut Then
                 Log("quote " & User & ": " & If(QuoteProduct, "-") & If(TypeOf m Is QuoteCancel, " cancelled", " timed out"))
@@ -132,7 +132,7 @@ Public Class TradeSession
 
 #Region "Deals"
     Private Sub Deal(ByVal m As TransactionWantConfirm)
-        Dim pr = ProductRow(m.Currency, Group)
+        Dim pr = ProductRow(m.Currency, Group), cf = Calc(Group), i = cf.GetProductIndex(m.Currency)
         Dim cu = Query(Cn, "SELECT * FROM ClientUser WHERE User_id = @p0", User).Rows(0)
         Dim lots = m.Amount, buy = m.BuyOrSell, price As Decimal = 0, pos As DataRow = Nothing
         Dim r = TransactionReturn.OK
@@ -147,9 +147,9 @@ Public Class TradeSession
         ElseIf lots > pr("MaxLots") Then
             r = TransactionReturn.LotsIncorrectWithMaxLots
         Else
-            Dim market = DealPrice(pr, buy)
+            Dim market = cf.GetBuySellPrice(i, buy)
             price = If(QuoteProduct = m.Currency, If(buy, QuoteAsk, QuoteBid), market)
-            If Math.Abs(market - price) > pr("Safe") * pr("Point") Then r = TransactionReturn.OverSafe
+            If Math.Abs(cf.Different(i, market, price)) > pr("Safe") Then r = TransactionReturn.OverSafe
         End If
         If r = TransactionReturn.OK AndAlso m.PliqTransacionNumber > 0 Then
             Dim p = Query(Cn, "SELECT * FROM ""Transaction"" WHERE TransactionNumber = @p0 AND User_id = @p1 AND IsCancel = 0 AND NonSettledLots > 0", m.PliqTransacionNumber, User)
@@ -183,7 +183,7 @@ Public Class TradeSession
                      Return
                  End If
                  Dim other As Long = pos("TransactionNumber"), otherPrice As Decimal = pos("Price")
-                 Dim pl = Math.Round(If(buy, otherPrice - price, price - otherPrice) * lots * pr("ContractSize") * pr("Rate"), 2)
+                 Dim pl = cf.PandL(i, Not buy, otherPrice, price, lots)
                  Dim dayCom As Decimal = 0, nightCom As Decimal = 0
                  If CDate(pos("SystemDate")).ToString("yyyy-MM-dd") = sd Then dayCom = lots * cu("DayCommission") Else nightCom = lots * cu("NightCommission")
                  Exec("INSERT INTO SettledPosition VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8)",
@@ -321,25 +321,28 @@ Public Class TradeSession
         ElseIf isPliq Then
             Return LimitOrderReturn.NormalLimitDontSupportPliqLimitOrderType
         End If
-        ' Distances in price units: the limit from the market price of the order's side, the stops from the limit.
-        Dim market = DealPrice(pr, buy), pt As Decimal = pr("Point")
-        Dim maxR = pr("LimitOrderMaxAcceptRange") * pt, minR = pr("LimitOrderMinAcceptRange") * pt, stopR = pr("StopLimitAcceptRange") * pt
+        ' As the client checks them (ranges in points): every price at most maxR from the market price (middle of bid
+        ' and ask), the limit at least minR from the price of the order's side, the stops at least stopR from the limit.
+        Dim cf = Calc(Group), i = cf.GetProductIndex(lo.Product.InputString)
+        Dim market = cf.GetMarketPrice(i, ""), side = cf.GetBuySellPrice(i, buy)
+        Dim maxR As Integer = pr("LimitOrderMaxAcceptRange"), minR As Integer = pr("LimitOrderMinAcceptRange"), stopR As Integer = pr("StopLimitAcceptRange")
+        Dim far = Function(p As Decimal) p > cf.AddCurrencyPoint(i, market, maxR) OrElse p < cf.AddCurrencyPoint(i, market, -maxR)
         If up.HasValue Then
-            If Math.Abs(up.Value - market) > maxR Then Return LimitOrderReturn.UpperLimitTooFarFromMarket
-            If up.Value < market + minR Then Return LimitOrderReturn.UpperLimitTooCloseFromMarket
+            If far(up.Value) Then Return LimitOrderReturn.UpperLimitTooFarFromMarket
+            If up.Value < cf.AddCurrencyPoint(i, side, minR) Then Return LimitOrderReturn.UpperLimitTooCloseFromMarket
         End If
         If dn.HasValue Then
-            If Math.Abs(dn.Value - market) > maxR Then Return LimitOrderReturn.LowerLimitTooFarFromMarket
-            If dn.Value > market - minR Then Return LimitOrderReturn.LowerLimitTooCloseFromMarket
+            If far(dn.Value) Then Return LimitOrderReturn.LowerLimitTooFarFromMarket
+            If dn.Value > cf.AddCurrencyPoint(i, side, -minR) Then Return LimitOrderReturn.LowerLimitTooCloseFromMarket
         End If
         Dim lim = If(up.HasValue, up.Value, dn.Value)
         If sp.HasValue Then
-            If Math.Abs(sp.Value - market) > maxR Then Return LimitOrderReturn.StopProfitTooFarFromLimit
-            If If(buy, sp.Value < lim + stopR, sp.Value > lim - stopR) Then Return LimitOrderReturn.StopProfitTooCloseFromLimit
+            If far(sp.Value) Then Return LimitOrderReturn.StopProfitTooFarFromLimit
+            If If(buy, sp.Value < cf.AddCurrencyPoint(i, lim, stopR), sp.Value > cf.AddCurrencyPoint(i, lim, -stopR)) Then Return LimitOrderReturn.StopProfitTooCloseFromLimit
         End If
         If sl.HasValue Then
-            If Math.Abs(sl.Value - market) > maxR Then Return LimitOrderReturn.StopLossTooFarFromLimit
-            If If(buy, sl.Value > lim - stopR, sl.Value < lim + stopR) Then Return LimitOrderReturn.StopLossTooCloseFromLimit
+            If far(sl.Value) Then Return LimitOrderReturn.StopLossTooFarFromLimit
+            If If(buy, sl.Value > cf.AddCurrencyPoint(i, lim, -stopR), sl.Value < cf.AddCurrencyPoint(i, lim, stopR)) Then Return LimitOrderReturn.StopLossTooCloseFromLimit
         End If
         Return LimitOrderReturn.OK
     End Function

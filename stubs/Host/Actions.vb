@@ -186,7 +186,6 @@ Public Class Actions
         ElseIf TypeOf el Is UIElement Then
             Dim u As UIElement = DirectCast(el, UIElement)
             Dispatcher.Invoke(AddressOf u.RaiseMouseLeftButtonDown)
-            Dispatcher.Invoke(AddressOf u.RaiseMouseLeftButtonUp)
         Else
             Return "[host] " & name & " cannot be clicked"
         End If

@@ -8,26 +8,18 @@ Namespace System.Windows.Controls
 
     Public Class Control
         Inherits FrameworkElement
-        Public Shared FocusedElement As Control
 
         Public Property IsEnabled As Boolean = True
         Public Property Background As Brush
         Public Property Foreground As Brush
         Public Property BorderBrush As Brush
         Public Property BorderThickness As Thickness
-        Public Property Padding As Thickness
         Public Property FontSize As Double = 11
         Public Property FontWeight As FontWeight = FontWeights.Normal
         Public Property FontFamily As FontFamily
-        Public Property HorizontalContentAlignment As HorizontalAlignment = HorizontalAlignment.Stretch
-        Public Property VerticalContentAlignment As VerticalAlignment = VerticalAlignment.Stretch
-        Public Property IsTabStop As Boolean = True
-        Public Property TabIndex As Integer = Integer.MaxValue
-        Public Property Template As Object
 
         Public Function Focus() As Boolean
             If Not IsEnabled OrElse Visibility <> Visibility.Visible Then Return False
-            FocusedElement = Me
             Return True
         End Function
     End Class
@@ -119,26 +111,6 @@ Namespace System.Windows.Controls
         Public Shared ReadOnly ColumnSpanProperty As DependencyProperty = DependencyProperty.RegisterAttached("ColumnSpan", GetType(Integer), GetType(Grid), New PropertyMetadata(1))
         Public ReadOnly Property RowDefinitions As New List(Of RowDefinition)
         Public ReadOnly Property ColumnDefinitions As New List(Of ColumnDefinition)
-        Public Property ShowGridLines As Boolean
-
-        Public Shared Sub SetRow(ByVal e As FrameworkElement, ByVal value As Integer)
-            e.SetValue(RowProperty, value)
-        End Sub
-        Public Shared Function GetRow(ByVal e As FrameworkElement) As Integer
-            Return CInt(e.GetValue(RowProperty))
-        End Function
-        Public Shared Sub SetColumn(ByVal e As FrameworkElement, ByVal value As Integer)
-            e.SetValue(ColumnProperty, value)
-        End Sub
-        Public Shared Function GetColumn(ByVal e As FrameworkElement) As Integer
-            Return CInt(e.GetValue(ColumnProperty))
-        End Function
-        Public Shared Sub SetColumnSpan(ByVal e As FrameworkElement, ByVal value As Integer)
-            e.SetValue(ColumnSpanProperty, value)
-        End Sub
-        Public Shared Sub SetRowSpan(ByVal e As FrameworkElement, ByVal value As Integer)
-            e.SetValue(RowSpanProperty, value)
-        End Sub
     End Class
 
     Public Enum Orientation
@@ -157,7 +129,6 @@ Namespace System.Windows.Controls
         Public Property Background As Brush
         Public Property BorderBrush As Brush
         Public Property BorderThickness As Thickness
-        Public Property Padding As Thickness
 
         Public Property Child As UIElement
             Get
@@ -186,7 +157,6 @@ Namespace System.Windows.Controls
         Public Property FontFamily As FontFamily
         Public Property TextAlignment As TextAlignment = TextAlignment.Left
         Public Property TextWrapping As TextWrapping = TextWrapping.NoWrap
-        Public Property Padding As Thickness
 
         Public Property Text As String
             Get
@@ -203,25 +173,11 @@ Namespace System.Windows.Controls
     End Class
     Public Delegate Sub TextChangedEventHandler(ByVal sender As Object, ByVal e As TextChangedEventArgs)
 
-    Public Enum ScrollBarVisibility
-        Disabled
-        Auto
-        Hidden
-        Visible
-    End Enum
-
     Public Class TextBox
         Inherits Control
         Private _text As String = ""
-        Public Property IsReadOnly As Boolean
-        Public Property MaxLength As Integer
-        Public Property AcceptsReturn As Boolean
         Public Property TextWrapping As TextWrapping = TextWrapping.NoWrap
         Public Property TextAlignment As TextAlignment = TextAlignment.Left
-        Public Property VerticalScrollBarVisibility As ScrollBarVisibility
-        Public Property HorizontalScrollBarVisibility As ScrollBarVisibility
-        Public Property SelectionStart As Integer
-        Public Property SelectionLength As Integer
         Public Event TextChanged As TextChangedEventHandler
 
         ''' <summary>Never Nothing; TextChanged is raised only when the text actually changes.</summary>
@@ -242,8 +198,6 @@ Namespace System.Windows.Controls
     Public Class PasswordBox
         Inherits Control
         Private _password As String = ""
-        Public Property PasswordChar As Char = "●"c
-        Public Property MaxLength As Integer
         Public Property Password As String
             Get
                 Return _password
@@ -262,18 +216,10 @@ Namespace System.Windows.Controls
 
     Public Class ScrollViewer
         Inherits ContentControl
-        Public Property VerticalScrollBarVisibility As ScrollBarVisibility = ScrollBarVisibility.Visible
-        Public Property HorizontalScrollBarVisibility As ScrollBarVisibility = ScrollBarVisibility.Disabled
     End Class
 
     Public NotInheritable Class ToolTipService
         Public Shared ReadOnly ToolTipProperty As DependencyProperty = DependencyProperty.RegisterAttached("ToolTip", GetType(Object), GetType(ToolTipService), New PropertyMetadata(Nothing))
-        Public Shared Sub SetToolTip(ByVal element As DependencyObject, ByVal value As Object)
-            element.SetValue(ToolTipProperty, value)
-        End Sub
-        Public Shared Function GetToolTip(ByVal element As DependencyObject) As Object
-            Return element.GetValue(ToolTipProperty)
-        End Function
     End Class
 
     Public Class Button
@@ -467,9 +413,6 @@ Namespace System.Windows.Controls
         Private _dialogResult As Boolean?
 
         Public Property Title As Object
-        Public Property HasCloseButton As Boolean = True
-        Public Property OverlayBrush As Brush
-        Public Property OverlayOpacity As Double = 1
 
         Public Event Closing As EventHandler(Of ComponentModel.CancelEventArgs)
         Public Event Closed As EventHandler
@@ -518,14 +461,10 @@ Namespace System.Windows.Controls
         End Sub
     End Class
 
-    ''' <summary>Template content kept by the XAML loader; LoadContent builds a new copy.</summary>
+    ''' <summary>Template content kept by the XAML loader; LoadContentFor builds a new copy.</summary>
     Public Class DataTemplate
         Inherits DependencyObject
         Friend Factory As Func(Of Object, UIElement)
-        Public Function LoadContent() As DependencyObject
-            If Factory Is Nothing Then Return Nothing
-            Return Factory(Nothing)
-        End Function
         ''' <summary>Builds the content with its {Binding} values read from item.</summary>
         Public Function LoadContentFor(ByVal item As Object) As UIElement
             If Factory Is Nothing Then Return Nothing
@@ -540,9 +479,6 @@ Namespace System.Windows.Controls.Primitives
     Public Class ButtonBase
         Inherits ContentControl
         Public Event Click As RoutedEventHandler
-        Public Property ClickMode As Object
-        Public Property Command As Object
-        Public Property CommandParameter As Object
 
         ''' <summary>What a user's click does: the toggle (for toggle buttons), then Click.</summary>
         Public Sub PerformClick()
@@ -558,7 +494,6 @@ Namespace System.Windows.Controls.Primitives
     Public Class ToggleButton
         Inherits ButtonBase
         Private _checked As Boolean? = False
-        Public Property IsThreeState As Boolean
         Public Event Checked As RoutedEventHandler
         Public Event Unchecked As RoutedEventHandler
 
@@ -659,8 +594,6 @@ Namespace System.Windows.Controls.Primitives
         Inherits FrameworkElement
         Private _child As UIElement
         Public Property IsOpen As Boolean
-        Public Property HorizontalOffset As Double
-        Public Property VerticalOffset As Double
         Public Property Child As UIElement
             Get
                 Return _child

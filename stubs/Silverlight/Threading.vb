@@ -6,8 +6,6 @@
 '       (checked between items) or the timeout passes; returns condition().
 '   Dispatcher.Main.RunFor(seconds As Double)   runs the loop for that many seconds.
 '   Dispatcher.Main.RunPending()                runs what is due now, then returns.
-'   Dispatcher.Errors                           exceptions thrown by queued work that the
-'                                               application's UnhandledException did not mark Handled.
 ' BeginInvoke may be called from any thread. An exception in queued work goes to
 ' Application.UnhandledException and is printed as "[error] message".
 Imports System.Threading
@@ -16,13 +14,11 @@ Namespace System.Windows.Threading
 
     Public Class Dispatcher
         Public Shared ReadOnly Main As New Dispatcher
-        Public Shared ReadOnly Errors As New List(Of Exception)
 
         Private ReadOnly queue As New Queue(Of Action)
         Private ReadOnly timers As New List(Of DispatcherTimer)
         Private ReadOnly signal As New AutoResetEvent(False)
         Private ReadOnly clock As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
-        Private pumpThread As Thread
 
         Friend ReadOnly Property Now As TimeSpan
             Get
@@ -30,19 +26,11 @@ Namespace System.Windows.Threading
             End Get
         End Property
 
-        Public Function CheckAccess() As Boolean
-            Return pumpThread Is Nothing OrElse pumpThread Is Thread.CurrentThread
-        End Function
-
         Public Sub BeginInvoke(ByVal a As Action)
             SyncLock queue
                 queue.Enqueue(a)
             End SyncLock
             signal.Set()
-        End Sub
-
-        Public Sub BeginInvoke(ByVal d As [Delegate], ByVal ParamArray args As Object())
-            BeginInvoke(Sub() d.DynamicInvoke(args))
         End Sub
 
         Friend Sub AddTimer(ByVal t As DispatcherTimer)
@@ -90,20 +78,13 @@ Namespace System.Windows.Threading
         Public Shared Sub ReportError(ByVal ex As Exception)
             If TypeOf ex Is Reflection.TargetInvocationException AndAlso ex.InnerException IsNot Nothing Then ex = ex.InnerException
             Console.WriteLine("[error] " & ex.GetType().Name & ": " & ex.Message)
-            Dim handled As Boolean = False
             Try
-                If Application.Current IsNot Nothing Then handled = Application.Current.RaiseUnhandledException(ex)
+                If Application.Current IsNot Nothing Then Application.Current.RaiseUnhandledException(ex)
             Catch
             End Try
-            If Not handled Then
-                SyncLock Errors
-                    Errors.Add(ex)
-                End SyncLock
-            End If
         End Sub
 
         Public Sub RunPending()
-            pumpThread = Thread.CurrentThread
             Dim n As Integer = 0
             While n < 10000 AndAlso RunOne()
                 n += 1
@@ -111,7 +92,6 @@ Namespace System.Windows.Threading
         End Sub
 
         Public Function RunUntil(ByVal condition As Func(Of Boolean), ByVal timeoutSeconds As Double) As Boolean
-            pumpThread = Thread.CurrentThread
             Dim deadline As TimeSpan = Now + TimeSpan.FromSeconds(timeoutSeconds)
             Do
                 If condition IsNot Nothing AndAlso condition() Then Return True

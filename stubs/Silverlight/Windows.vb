@@ -19,21 +19,14 @@ Namespace System.Windows
             Me.DefaultValue = defaultValue
             Me.PropertyChangedCallback = propertyChangedCallback
         End Sub
-        Public Sub New(ByVal propertyChangedCallback As PropertyChangedCallback)
-            Me.PropertyChangedCallback = propertyChangedCallback
-        End Sub
     End Class
 
     Public Class DependencyProperty
-        Public ReadOnly Property Name As String
         Public ReadOnly Property PropertyType As Type
-        Public ReadOnly Property OwnerType As Type
         Public ReadOnly Property Metadata As PropertyMetadata
 
         Private Sub New(ByVal name As String, ByVal propertyType As Type, ByVal ownerType As Type, ByVal metadata As PropertyMetadata)
-            Me.Name = name
             Me.PropertyType = propertyType
-            Me.OwnerType = ownerType
             Me.Metadata = If(metadata, New PropertyMetadata(Nothing))
         End Sub
 
@@ -57,12 +50,8 @@ Namespace System.Windows
 
     Public Class DependencyPropertyChangedEventArgs
         Inherits EventArgs
-        Public ReadOnly Property [Property] As DependencyProperty
-        Public ReadOnly Property OldValue As Object
         Public ReadOnly Property NewValue As Object
-        Public Sub New(ByVal p As DependencyProperty, ByVal oldValue As Object, ByVal newValue As Object)
-            Me.Property = p
-            Me.OldValue = oldValue
+        Public Sub New(ByVal newValue As Object)
             Me.NewValue = newValue
         End Sub
     End Class
@@ -77,10 +66,6 @@ Namespace System.Windows
             End Get
         End Property
 
-        Public Function CheckAccess() As Boolean
-            Return Dispatcher.Main.CheckAccess()
-        End Function
-
         Public Function GetValue(ByVal dp As DependencyProperty) As Object
             Dim v As Object = Nothing
             If values.TryGetValue(dp, v) Then Return v
@@ -91,7 +76,7 @@ Namespace System.Windows
             Dim old As Object = GetValue(dp)
             values(dp) = value
             If Not Object.Equals(old, value) AndAlso dp.Metadata.PropertyChangedCallback IsNot Nothing Then
-                dp.Metadata.PropertyChangedCallback.Invoke(Me, New DependencyPropertyChangedEventArgs(dp, old, value))
+                dp.Metadata.PropertyChangedCallback.Invoke(Me, New DependencyPropertyChangedEventArgs(value))
             End If
         End Sub
 
@@ -110,9 +95,8 @@ Namespace System.Windows
         Inherits EventArgs
         Public Property Handled As Boolean
         Public Property ExceptionObject As Exception
-        Public Sub New(ByVal ex As Exception, ByVal handled As Boolean)
+        Public Sub New(ByVal ex As Exception)
             ExceptionObject = ex
-            Me.Handled = handled
         End Sub
     End Class
 
@@ -136,7 +120,6 @@ Namespace System.Windows
         Center
         Left
         Right
-        Justify
     End Enum
     Public Enum TextWrapping
         Wrap = 1
@@ -196,31 +179,9 @@ Namespace System.Windows
         End Sub
     End Structure
 
-    ''' <summary>A time span, or Automatic (the default value) when HasTimeSpan is False.</summary>
-    Public Structure Duration
-        Private ReadOnly span As TimeSpan?
-        Public Sub New(ByVal timeSpan As TimeSpan)
-            span = timeSpan
-        End Sub
-        Public ReadOnly Property HasTimeSpan As Boolean
-            Get
-                Return span.HasValue
-            End Get
-        End Property
-        Public ReadOnly Property TimeSpan As TimeSpan
-            Get
-                Return span.GetValueOrDefault()
-            End Get
-        End Property
-        Public Shared ReadOnly Property Automatic As Duration
-            Get
-                Return New Duration()
-            End Get
-        End Property
-        Public Shared Widening Operator CType(ByVal t As TimeSpan) As Duration
-            Return New Duration(t)
-        End Operator
-    End Structure
+    ''' <summary>Callers only ever hand on the default value, so there is nothing to hold.</summary>
+    Public Class Duration
+    End Class
 
     Public Structure GridLength
         Public ReadOnly Property Value As Double
@@ -235,16 +196,6 @@ Namespace System.Windows
         Public Shared ReadOnly Property Auto As GridLength
             Get
                 Return New GridLength(1, GridUnitType.Auto)
-            End Get
-        End Property
-        Public ReadOnly Property IsStar As Boolean
-            Get
-                Return GridUnitType = GridUnitType.Star
-            End Get
-        End Property
-        Public ReadOnly Property IsAuto As Boolean
-            Get
-                Return GridUnitType = GridUnitType.Auto
             End Get
         End Property
     End Structure
@@ -266,9 +217,6 @@ Namespace System.Windows
     Public NotInheritable Class FontWeights
         Public Shared ReadOnly Property Normal As New FontWeight(400)
         Public Shared ReadOnly Property Bold As New FontWeight(700)
-        Public Shared ReadOnly Property SemiBold As New FontWeight(600)
-        Public Shared ReadOnly Property Light As New FontWeight(300)
-        Public Shared ReadOnly Property Thin As New FontWeight(100)
     End Class
 
     ''' <summary>Resources keyed by x:Key or x:Name.</summary>
@@ -277,9 +225,6 @@ Namespace System.Windows
         Public Overloads Sub Add(ByVal key As Object, ByVal value As Object)
             MyBase.Item(key) = value
         End Sub
-        Public Overloads Function Contains(ByVal key As Object) As Boolean
-            Return ContainsKey(key)
-        End Function
     End Class
 
     Public Class SetterBase
@@ -315,7 +260,6 @@ Namespace System.Windows
         Public Property RenderTransformOrigin As Point
 
         Public Event MouseLeftButtonDown As Input.MouseButtonEventHandler
-        Public Event MouseLeftButtonUp As Input.MouseButtonEventHandler
         Public Event KeyDown As Input.KeyEventHandler
 
         ''' <summary>The containing element (set by panels, content and item collections), or Nothing.</summary>
@@ -328,12 +272,6 @@ Namespace System.Windows
 
         Public Sub RaiseMouseLeftButtonDown()
             RaiseEvent MouseLeftButtonDown(Me, New Input.MouseButtonEventArgs With {.OriginalSource = Me})
-        End Sub
-        Public Sub RaiseMouseLeftButtonUp()
-            RaiseEvent MouseLeftButtonUp(Me, New Input.MouseButtonEventArgs With {.OriginalSource = Me})
-        End Sub
-        Public Sub RaiseKeyDown(ByVal key As Input.Key)
-            RaiseEvent KeyDown(Me, New Input.KeyEventArgs(key) With {.OriginalSource = Me})
         End Sub
 
         ''' <summary>True when the root of this element is the RootVisual or an open window.</summary>
@@ -400,7 +338,6 @@ Namespace System.Windows
         Public Property Tag As Object
         Public Property Cursor As Input.Cursor
         Public Property Name As String = ""
-        Public Property DataContext As Object
         Public Property Style As Style
         Public Property Resources As New ResourceDictionary
 
@@ -515,12 +452,9 @@ Namespace System.Windows
         Public Sub RaiseExit()
             RaiseEvent Exit(Me, EventArgs.Empty)
         End Sub
-        ''' <summary>Raises UnhandledException; returns True if a handler marked it Handled.</summary>
-        Public Function RaiseUnhandledException(ByVal ex As Exception) As Boolean
-            Dim e As New ApplicationUnhandledExceptionEventArgs(ex, False)
-            RaiseEvent UnhandledException(Me, e)
-            Return e.Handled
-        End Function
+        Public Sub RaiseUnhandledException(ByVal ex As Exception)
+            RaiseEvent UnhandledException(Me, New ApplicationUnhandledExceptionEventArgs(ex))
+        End Sub
 
         Public Shared Sub LoadComponent(ByVal component As Object, ByVal resourceLocator As Uri)
             Markup.XamlLoader.LoadComponent(component, resourceLocator)
@@ -564,7 +498,6 @@ Namespace System.Windows.Interop
     Public Class Content
         Public Property ActualWidth As Double = 1024
         Public Property ActualHeight As Double = 768
-        Public Property IsFullScreen As Boolean
     End Class
 
     ''' <summary>The plug-in: Source is set by the host program (default the .xap on localhost).</summary>

@@ -3,7 +3,6 @@
 ' (presentation/sdk namespaces or clr-namespace types of any loaded assembly), attributes with string
 ' conversion, attached properties, property elements, content properties, resources, x:Name (FindName),
 ' event attributes bound to the root object's method, DataTemplates kept for per-row instantiation.
-Imports System.ComponentModel
 Imports System.Globalization
 Imports System.Linq.Expressions
 Imports System.Reflection
@@ -23,17 +22,16 @@ Namespace System.Windows.Markup
 
     Public NotInheritable Class XamlLoader
         Private Const XNs As String = "http://schemas.microsoft.com/winfx/2006/xaml"
+        Private Const PresentationNs As String = "http://schemas.microsoft.com/winfx/2006/xaml/presentation"
         Private Shared ReadOnly IgnoredNs As String() = {"http://schemas.microsoft.com/expression/blend/2008", "http://schemas.openxmlformats.org/markup-compatibility/2006"}
-        Private Shared ReadOnly PresentationNamespaces As String() = {"System.Windows.Controls", "System.Windows.Controls.Primitives", "System.Windows.Shapes", "System.Windows.Media", "System.Windows.Media.Animation", "System.Windows.Media.Imaging", "System.Windows.Data", "System.Windows"}
+        Private Shared ReadOnly PresentationNamespaces As String() = {"System.Windows.Controls", "System.Windows.Controls.Primitives", "System.Windows.Shapes", "System.Windows.Media", "System.Windows.Media.Animation", "System.Windows"}
         Private Shared ReadOnly TypeCache As New Dictionary(Of String, Type)
 
         ''' <summary>What one load needs: the root object (event handlers), its name scope, resources, and the row item inside a template.</summary>
         Private Class Context
             Public Root As Object
             Public Scope As Dictionary(Of String, Object)
-            Public Resources As New List(Of ResourceDictionary)
             Public Item As Object
-            Public InTemplate As Boolean
             Public Ignorable As New HashSet(Of String)
             Public Source As String
         End Class
@@ -155,24 +153,18 @@ Namespace System.Windows.Markup
                 Dim tpl As New DataTemplate
                 Dim content As XElement = el.Elements().FirstOrDefault()
                 Dim root As Object = ctx.Root
-                Dim res As List(Of ResourceDictionary) = ctx.Resources.ToList()
                 Dim src As String = ctx.Source
                 Dim ign As HashSet(Of String) = ctx.Ignorable
                 If content IsNot Nothing Then
                     tpl.Factory = Function(item As Object)
-                                      Dim c As New Context With {.Root = root, .Scope = New Dictionary(Of String, Object), .Resources = res, .Item = item, .InTemplate = True, .Source = src, .Ignorable = ign}
+                                      Dim c As New Context With {.Root = root, .Scope = New Dictionary(Of String, Object), .Item = item, .Source = src, .Ignorable = ign}
                                       Dim made As Object = Build(content, c)
                                       Dim fe As FrameworkElement = TryCast(made, FrameworkElement)
-                                      If fe IsNot Nothing Then
-                                          fe.NameScope = c.Scope
-                                          fe.DataContext = item
-                                      End If
+                                      If fe IsNot Nothing Then fe.NameScope = c.Scope
                                       Return TryCast(made, UIElement)
                                   End Function
                 End If
                 RegisterName(tpl, el, ctx)
-                Dim tplKey As XAttribute = el.Attribute(XName.Get("Key", XNs))
-                If tplKey IsNot Nothing Then PendingKeys.AddOrUpdate(tpl, tplKey.Value)
                 Return tpl
             End If
             Dim obj As Object
@@ -182,22 +174,18 @@ Namespace System.Windows.Markup
                 Throw New XamlParseException(ctx.Source & ": creating " & t.Name & ": " & ex.InnerException.Message, ex.InnerException)
             End Try
             Fill(obj, el, ctx)
-            Dim keyAttr As XAttribute = el.Attribute(XName.Get("Key", XNs))
-            If keyAttr IsNot Nothing Then PendingKeys.AddOrUpdate(obj, keyAttr.Value)
             Return obj
         End Function
 
         Private Shared Sub RegisterName(ByVal obj As Object, ByVal el As XElement, ByVal ctx As Context)
-            Dim n As XAttribute = If(el.Attribute(XName.Get("Name", XNs)), el.Attribute("Name"))
+            Dim n As XAttribute = el.Attribute(XName.Get("Name", XNs))
             If n Is Nothing Then Return
             ctx.Scope(n.Value) = obj
             Dim fe As FrameworkElement = TryCast(obj, FrameworkElement)
             If fe IsNot Nothing Then fe.Name = n.Value
         End Sub
 
-        Private Shared ReadOnly DeferredProps As String() = {"SelectedIndex", "SelectedItem", "SelectedDate", "IsChecked", "Style"}
-
-        ''' <summary>Sets attributes, then children (content or property elements), then the deferred selection attributes.</summary>
+        ''' <summary>Sets attributes, then children (content or property elements).</summary>
         Private Shared Sub Fill(ByVal obj As Object, ByVal el As XElement, ByVal ctx As Context)
             For Each a As XAttribute In el.Attributes()
                 If a.IsNamespaceDeclaration Then Continue For
@@ -209,26 +197,14 @@ Namespace System.Windows.Markup
                 End If
             Next
             RegisterName(obj, el, ctx)
-            Dim deferred As New List(Of XAttribute)
             For Each a As XAttribute In el.Attributes()
                 If a.IsNamespaceDeclaration OrElse IsIgnored(a.Name.NamespaceName, ctx) Then Continue For
                 If a.Name.NamespaceName = XNs Then Continue For
-                If a.Name.NamespaceName = "" AndAlso a.Name.LocalName = "Name" Then Continue For
-                If a.Name.NamespaceName = "" AndAlso DeferredProps.Contains(a.Name.LocalName) Then
-                    deferred.Add(a)
-                    Continue For
-                End If
-                SetAttribute(obj, el, a, ctx)
+                SetAttribute(obj, a, ctx)
             Next
 
             Dim contentItems As New List(Of Object)
-            For Each node As XNode In el.Nodes()
-                Dim child As XElement = TryCast(node, XElement)
-                If child Is Nothing Then
-                    Dim tx As XText = TryCast(node, XText)
-                    If tx IsNot Nothing AndAlso tx.Value.Trim() <> "" Then contentItems.Add(tx.Value.Trim())
-                    Continue For
-                End If
+            For Each child As XElement In el.Elements()
                 If IsIgnored(child.Name.NamespaceName, ctx) Then Continue For
                 If child.Name.LocalName.Contains(".") Then
                     SetPropertyElement(obj, child, ctx)
@@ -237,10 +213,6 @@ Namespace System.Windows.Markup
                 End If
             Next
             If contentItems.Count > 0 Then AddContent(obj, contentItems, el, ctx)
-
-            For Each a As XAttribute In deferred
-                SetAttribute(obj, el, a, ctx)
-            Next
         End Sub
 
         ''' <summary>Puts child objects into the content property of obj.</summary>
@@ -253,39 +225,15 @@ Namespace System.Windows.Markup
                 For Each i As Object In items
                     DirectCast(obj, ItemsControl).Items.Add(i)
                 Next
-            ElseIf TypeOf obj Is ResourceDictionary Then
-                For Each i As Object In items
-                    AddResource(DirectCast(obj, ResourceDictionary), i, ctx)
-                Next
-            ElseIf TypeOf obj Is TextBlock OrElse TypeOf obj Is TextBox Then
-                SetMember(obj, "Text", String.Concat(items), el, ctx)
-            ElseIf TypeOf obj Is Animation.Storyboard Then
-                For Each i As Object In items
-                    DirectCast(obj, Animation.Storyboard).Children.Add(DirectCast(i, Animation.Timeline))
-                Next
             ElseIf TypeOf obj Is Style Then
                 For Each i As Object In items
                     DirectCast(obj, Style).Setters.Add(DirectCast(i, SetterBase))
                 Next
             Else
-                Dim name As String = Nothing
-                For Each candidate As String In {"Content", "Child", "Children", "Items"}
-                    If obj.GetType().GetProperty(candidate) IsNot Nothing Then
-                        name = candidate
-                        Exit For
-                    End If
-                Next
-                If name Is Nothing Then Throw New XamlParseException(ctx.Source & ": " & obj.GetType().Name & " takes no content")
-                Dim p As PropertyInfo = obj.GetType().GetProperty(name)
-                If p.CanWrite AndAlso Not (name = "Children" OrElse name = "Items") Then
-                    If items.Count > 1 Then Throw New XamlParseException(ctx.Source & ": " & obj.GetType().Name & " takes one child")
-                    p.SetValue(obj, items(0))
-                Else
-                    Dim coll As Object = p.GetValue(obj)
-                    For Each i As Object In items
-                        CallByName(coll, "Add", CallType.Method, i)
-                    Next
-                End If
+                Dim p As PropertyInfo = If(obj.GetType().GetProperty("Content"), obj.GetType().GetProperty("Child"))
+                If p Is Nothing Then Throw New XamlParseException(ctx.Source & ": " & obj.GetType().Name & " takes no content")
+                If items.Count > 1 Then Throw New XamlParseException(ctx.Source & ": " & obj.GetType().Name & " takes one child")
+                p.SetValue(obj, items(0))
             End If
         End Sub
 
@@ -300,29 +248,16 @@ Namespace System.Windows.Markup
             For Each kv As KeyValuePair(Of String, Object) In ctx.Scope
                 If kv.Value Is res Then key = kv.Key
             Next
-            Dim k As String = Nothing
-            If PendingKeys.TryGetValue(res, k) Then
-                key = k
-                PendingKeys.Remove(res)
-            End If
-            If key Is Nothing Then
-                Dim st As Style = TryCast(res, Style)
-                If st IsNot Nothing AndAlso st.TargetType IsNot Nothing Then key = st.TargetType
-            End If
-            If key Is Nothing Then Throw New XamlParseException(ctx.Source & ": resource without x:Key or x:Name")
+            If key Is Nothing Then Throw New XamlParseException(ctx.Source & ": resource without x:Name")
             dict.Add(key, res)
         End Sub
 
-        Private Shared ReadOnly PendingKeys As New Runtime.CompilerServices.ConditionalWeakTable(Of Object, String)
-
         ''' <summary>A property element "Type.Prop": a collection is added to, anything else is set to the single child.</summary>
         Private Shared Sub SetPropertyElement(ByVal obj As Object, ByVal pel As XElement, ByVal ctx As Context)
-            Dim parts As String() = pel.Name.LocalName.Split("."c)
-            Dim propName As String = parts(1)
-            Dim p As PropertyInfo = obj.GetType().GetProperty(propName, BindingFlags.Public Or BindingFlags.Instance)
-            Dim current As Object = If(p IsNot Nothing AndAlso p.CanRead, p.GetValue(obj), Nothing)
+            Dim p As PropertyInfo = obj.GetType().GetProperty(pel.Name.LocalName.Split("."c)(1), BindingFlags.Public Or BindingFlags.Instance)
+            If p Is Nothing Then Throw New XamlParseException(ctx.Source & ": unknown property element " & pel.Name.LocalName)
+            Dim current As Object = p.GetValue(obj)
             Dim dict As ResourceDictionary = TryCast(current, ResourceDictionary)
-            If dict IsNot Nothing Then ctx.Resources.Add(dict)
             Dim children As New List(Of Object)
             For Each c As XElement In pel.Elements()
                 If IsIgnored(c.Name.NamespaceName, ctx) Then Continue For
@@ -331,17 +266,9 @@ Namespace System.Windows.Markup
                 children.Add(made)
             Next
             If dict IsNot Nothing Then Return
-            If p Is Nothing Then
-                ' attached property element, e.g. ToolTipService.ToolTip
-                Dim owner As Type = ResolveType(XName.Get(parts(0), pel.Name.NamespaceName), ctx)
-                Dim dp As DependencyProperty = FindDP(owner, propName)
-                If dp Is Nothing OrElse children.Count <> 1 Then Throw New XamlParseException(ctx.Source & ": unknown property element " & pel.Name.LocalName)
-                DirectCast(obj, DependencyObject).SetValue(dp, children(0))
-                Return
-            End If
-            If current IsNot Nothing AndAlso Not TypeOf current Is String AndAlso (TypeOf current Is IList OrElse current.GetType().GetMethod("Add") IsNot Nothing) AndAlso Not (children.Count = 1 AndAlso p.PropertyType.IsInstanceOfType(children(0)) AndAlso p.CanWrite) Then
+            If TypeOf current Is IList Then
                 For Each c As Object In children
-                    CallByName(current, "Add", CallType.Method, c)
+                    DirectCast(current, IList).Add(c)
                 Next
             Else
                 If children.Count <> 1 Then Throw New XamlParseException(ctx.Source & ": " & pel.Name.LocalName & " takes one child")
@@ -355,58 +282,26 @@ Namespace System.Windows.Markup
             Return TryCast(f.GetValue(Nothing), DependencyProperty)
         End Function
 
-        Private Shared Sub SetAttribute(ByVal obj As Object, ByVal el As XElement, ByVal a As XAttribute, ByVal ctx As Context)
+        ''' <summary>Sets an attached property (Grid.Row) or a property or event of obj from attribute text.</summary>
+        Private Shared Sub SetAttribute(ByVal obj As Object, ByVal a As XAttribute, ByVal ctx As Context)
             Dim name As String = a.Name.LocalName
             If name.Contains(".") Then
                 Dim parts As String() = name.Split("."c)
-                Dim ns As String = If(a.Name.NamespaceName = "", el.Name.NamespaceName, a.Name.NamespaceName)
-                If ns.StartsWith("clr-namespace:") AndAlso a.Name.NamespaceName = "" Then ns = "http://schemas.microsoft.com/winfx/2006/xaml/presentation"
-                Dim owner As Type = ResolveType(XName.Get(parts(0), ns), ctx)
-                If owner.IsInstanceOfType(obj) AndAlso obj.GetType().GetProperty(parts(1)) IsNot Nothing Then
-                    SetMember(obj, parts(1), a.Value, el, ctx)
-                    Return
-                End If
-                Dim dp As DependencyProperty = FindDP(owner, parts(1))
+                Dim dp As DependencyProperty = FindDP(ResolveType(XName.Get(parts(0), PresentationNs), ctx), parts(1))
                 If dp Is Nothing Then Throw New XamlParseException(ctx.Source & ": unknown attached property " & name)
-                DirectCast(obj, DependencyObject).SetValue(dp, ConvertMarkup(a.Value, If(dp.PropertyType, GetType(Object)), ctx))
+                DirectCast(obj, DependencyObject).SetValue(dp, ConvertMarkup(a.Value, dp.PropertyType, ctx))
                 Return
             End If
-            SetMember(obj, name, a.Value, el, ctx)
-        End Sub
-
-        ''' <summary>Sets a property or binds an event of obj from attribute text.</summary>
-        Private Shared Sub SetMember(ByVal obj As Object, ByVal name As String, ByVal value As String, ByVal el As XElement, ByVal ctx As Context)
             Dim t As Type = obj.GetType()
             Dim ev As EventInfo = t.GetEvent(name, BindingFlags.Public Or BindingFlags.Instance)
             If ev IsNot Nothing Then
-                ev.AddEventHandler(obj, MakeHandler(ev.EventHandlerType, ctx.Root, value, ctx))
+                ev.AddEventHandler(obj, MakeHandler(ev.EventHandlerType, ctx.Root, a.Value, ctx))
                 Return
             End If
-            Dim p As PropertyInfo = Nothing
-            Try
-                p = t.GetProperty(name, BindingFlags.Public Or BindingFlags.Instance)
-            Catch ex As AmbiguousMatchException
-                p = t.GetProperties(BindingFlags.Public Or BindingFlags.Instance).First(Function(x) x.Name = name AndAlso x.DeclaringType Is t OrElse x.Name = name)
-            End Try
-            If p Is Nothing OrElse Not p.CanWrite Then
-                Dim f As FieldInfo = t.GetField(name, BindingFlags.Public Or BindingFlags.Instance)
-                If f IsNot Nothing Then
-                    f.SetValue(obj, ConvertMarkup(value, f.FieldType, ctx))
-                    Return
-                End If
-                Throw New XamlParseException(ctx.Source & ": " & t.Name & " has no settable property or event " & name)
-            End If
-            Dim v As Object = ConvertMarkup(value, p.PropertyType, ctx)
-            If v Is Unset Then Return
-            p.SetValue(obj, v)
-            If name = "Style" AndAlso TypeOf v Is Style Then
-                For Each s As Setter In DirectCast(v, Style).Setters.OfType(Of Setter)()
-                    SetMember(obj, Convert.ToString(s.Property), Convert.ToString(s.Value), el, ctx)
-                Next
-            End If
+            Dim p As PropertyInfo = t.GetProperty(name, BindingFlags.Public Or BindingFlags.Instance)
+            If p Is Nothing OrElse Not p.CanWrite Then Throw New XamlParseException(ctx.Source & ": " & t.Name & " has no settable property or event " & name)
+            p.SetValue(obj, ConvertMarkup(a.Value, p.PropertyType, ctx))
         End Sub
-
-        Private Shared ReadOnly Unset As New Object
 
         ''' <summary>A delegate of handlerType calling the root's method (any access; 0 or 2 parameters, converted).</summary>
         Private Shared Function MakeHandler(ByVal handlerType As Type, ByVal root As Object, ByVal methodName As String, ByVal ctx As Context) As [Delegate]
@@ -424,150 +319,42 @@ Namespace System.Windows.Markup
             Return Expression.Lambda(handlerType, body, ps).Compile()
         End Function
 
-        ''' <summary>Markup extensions ({Binding}, {StaticResource}, {x:Null}, {TemplateBinding}) or plain text conversion.</summary>
+        ''' <summary>{Binding Path} (read from the row item of a template) or plain text conversion.</summary>
         Private Shared Function ConvertMarkup(ByVal text As String, ByVal target As Type, ByVal ctx As Context) As Object
-            If text.StartsWith("{}") Then Return ConvertText(text.Substring(2), target, ctx)
-            If Not (text.StartsWith("{") AndAlso text.EndsWith("}")) Then Return ConvertText(text, target, ctx)
-            Dim inner As String = text.Substring(1, text.Length - 2).Trim()
-            Dim sp As Integer = inner.IndexOf(" "c)
-            Dim kind As String = If(sp < 0, inner, inner.Substring(0, sp))
-            Dim rest As String = If(sp < 0, "", inner.Substring(sp + 1).Trim())
-            Select Case kind
-                Case "x:Null"
-                    Return Nothing
-                Case "StaticResource"
-                    Return FindResource(rest, ctx)
-                Case "TemplateBinding", "RelativeSource"
-                    Return Unset
-                Case "Binding"
-                    Dim b As Binding = ParseBinding(rest, ctx)
-                    If target Is GetType(Binding) Then Return b
-                    If Not ctx.InTemplate Then Return Unset
-                    Dim v As Object = b.Evaluate(ctx.Item, target)
-                    If v Is Nothing OrElse target.IsInstanceOfType(v) Then Return v
-                    Return ConvertText(Convert.ToString(v, CultureInfo.InvariantCulture), target, ctx)
-            End Select
-            Throw New XamlParseException(ctx.Source & ": unsupported markup " & text)
-        End Function
-
-        Private Shared Function ParseBinding(ByVal rest As String, ByVal ctx As Context) As Binding
-            Dim b As New Binding
-            For Each part As String In SplitTop(rest)
-                Dim eq As Integer = part.IndexOf("="c)
-                If eq < 0 Then
-                    b.Path = part.Trim()
-                    Continue For
-                End If
-                Dim k As String = part.Substring(0, eq).Trim()
-                Dim v As String = part.Substring(eq + 1).Trim()
-                Select Case k
-                    Case "Path" : b.Path = v
-                    Case "Converter" : b.Converter = DirectCast(ConvertMarkup(v, GetType(IValueConverter), ctx), IValueConverter)
-                    Case "ConverterParameter" : b.ConverterParameter = v.Trim("'"c)
-                    Case "StringFormat" : b.StringFormat = v.Trim("'"c)
-                    Case "Mode" : b.Mode = CType([Enum].Parse(GetType(BindingMode), v), BindingMode)
-                    Case "ElementName" : b.ElementName = v
-                    Case "FallbackValue" : b.FallbackValue = v
-                    Case "TargetNullValue" : b.TargetNullValue = v
-                End Select
-            Next
-            Return b
-        End Function
-
-        ''' <summary>Splits on commas that are not inside braces or quotes.</summary>
-        Private Shared Function SplitTop(ByVal s As String) As List(Of String)
-            Dim l As New List(Of String)
-            Dim depth As Integer = 0
-            Dim quoted As Boolean = False
-            Dim cur As New Text.StringBuilder
-            For Each c As Char In s
-                If c = "'"c Then quoted = Not quoted
-                If Not quoted Then
-                    If c = "{"c Then depth += 1
-                    If c = "}"c Then depth -= 1
-                    If c = ","c AndAlso depth = 0 Then
-                        l.Add(cur.ToString())
-                        cur.Clear()
-                        Continue For
-                    End If
-                End If
-                cur.Append(c)
-            Next
-            If cur.ToString().Trim() <> "" Then l.Add(cur.ToString())
-            Return l
-        End Function
-
-        Private Shared Function FindResource(ByVal key As String, ByVal ctx As Context) As Object
-            For i As Integer = ctx.Resources.Count - 1 To 0 Step -1
-                If ctx.Resources(i).ContainsKey(key) Then Return ctx.Resources(i)(key)
-            Next
-            If Application.Current IsNot Nothing AndAlso Application.Current.Resources.ContainsKey(key) Then Return Application.Current.Resources(key)
-            Throw New XamlParseException(ctx.Source & ": resource not found: " & key)
+            If Not text.StartsWith("{") Then Return ConvertText(text, target, ctx)
+            If Not (text.StartsWith("{Binding ") AndAlso text.EndsWith("}")) Then Throw New XamlParseException(ctx.Source & ": unsupported markup " & text)
+            Dim v As Object = New Binding(text.Substring(9, text.Length - 10).Trim()).Evaluate(ctx.Item)
+            If v Is Nothing OrElse target.IsInstanceOfType(v) Then Return v
+            Return ConvertText(Convert.ToString(v, CultureInfo.InvariantCulture), target, ctx)
         End Function
 
         ''' <summary>Converts attribute text to the property type.</summary>
-        Public Shared Function ConvertText(ByVal text As String, ByVal target As Type) As Object
-            Return ConvertText(text, target, New Context With {.Source = "(value)"})
-        End Function
-
         Private Shared Function ConvertText(ByVal text As String, ByVal target As Type, ByVal ctx As Context) As Object
             Dim inv As CultureInfo = CultureInfo.InvariantCulture
-            Dim u As Type = Nullable.GetUnderlyingType(target)
-            If u IsNot Nothing Then
-                If text.Trim() = "" Then Return Nothing
-                target = u
-            End If
             Dim s As String = text.Trim()
             If target Is GetType(String) OrElse target Is GetType(Object) Then Return text
             If target.IsEnum Then Return [Enum].Parse(target, s, True)
             If target Is GetType(Boolean) Then Return Boolean.Parse(s)
-            If target Is GetType(Double) Then
-                If s = "Auto" Then Return Double.NaN
-                Return Double.Parse(s, inv)
-            End If
-            If target Is GetType(Single) Then Return Single.Parse(s, inv)
+            If target Is GetType(Double) Then Return Double.Parse(s, inv)
             If target Is GetType(Integer) Then Return Integer.Parse(s, inv)
-            If target Is GetType(Long) Then Return Long.Parse(s, inv)
-            If target Is GetType(Decimal) Then Return Decimal.Parse(s, inv)
-            If target Is GetType(Byte) Then Return Byte.Parse(s, inv)
-            If target Is GetType(Date) Then Return Date.Parse(s, inv)
-            If target Is GetType(TimeSpan) Then Return TimeSpan.Parse(s, inv)
-            If target Is GetType(Uri) Then Return New Uri(s, UriKind.RelativeOrAbsolute)
             If target Is GetType(Thickness) Then
                 Dim v As Double() = Numbers(s)
                 If v.Length = 1 Then Return New Thickness(v(0))
-                If v.Length = 2 Then Return New Thickness(v(0), v(1), v(0), v(1))
                 Return New Thickness(v(0), v(1), v(2), v(3))
             End If
             If target Is GetType(Point) Then
                 Dim v As Double() = Numbers(s)
                 Return New Point(v(0), v(1))
             End If
-            If target Is GetType(Size) Then
-                Dim v As Double() = Numbers(s)
-                Return New Size(v(0), v(1))
-            End If
             If target Is GetType(GridLength) Then
-                If s.Equals("Auto", StringComparison.OrdinalIgnoreCase) Then Return GridLength.Auto
-                If s.EndsWith("*") Then Return New GridLength(If(s = "*", 1, Double.Parse(s.TrimEnd("*"c), inv)), GridUnitType.Star)
+                If s = "Auto" Then Return GridLength.Auto
+                If s = "*" Then Return New GridLength(1, GridUnitType.Star)
                 Return New GridLength(Double.Parse(s, inv))
             End If
-            If target Is GetType(Color) Then Return ParseColor(s, ctx)
-            If target Is GetType(Brush) OrElse target Is GetType(SolidColorBrush) Then Return New SolidColorBrush(ParseColor(s, ctx))
+            If target Is GetType(Brush) Then Return New SolidColorBrush(ParseColor(s, ctx))
             If target Is GetType(FontWeight) Then Return GetType(FontWeights).GetProperty(s).GetValue(Nothing)
-            If target Is GetType(FontFamily) Then Return New FontFamily(s)
             If target Is GetType(Geometry) Then Return New Geometry With {.Data = s}
-            If target Is GetType(Input.Cursor) Then Return GetType(Input.Cursors).GetProperty(s).GetValue(Nothing)
-            If target Is GetType(ImageSource) Then Return New Imaging.BitmapImage(New Uri(s, UriKind.RelativeOrAbsolute))
-            If target Is GetType(Type) Then
-                Dim tn As String = s
-                Dim ns As String = "http://schemas.microsoft.com/winfx/2006/xaml/presentation"
-                Return ResolveType(XName.Get(tn, ns), ctx)
-            End If
-            If target Is GetType(Duration) Then
-                If s = "Automatic" OrElse s = "Forever" Then Return New Duration()
-                Return New Duration(TimeSpan.Parse(s, inv))
-            End If
+            If target Is GetType(Type) Then Return ResolveType(XName.Get(s, PresentationNs), ctx)
             Throw New XamlParseException(ctx.Source & ": cannot convert """ & text & """ to " & target.Name)
         End Function
 
@@ -578,7 +365,6 @@ Namespace System.Windows.Markup
         Private Shared Function ParseColor(ByVal s As String, ByVal ctx As Context) As Color
             If s.StartsWith("#") Then
                 Dim h As String = s.Substring(1)
-                If h.Length = 3 OrElse h.Length = 4 Then h = String.Concat(h.Select(Function(ch) ch & ch))
                 If h.Length = 6 Then h = "FF" & h
                 Dim v As UInteger = UInteger.Parse(h, NumberStyles.HexNumber)
                 Return Color.FromArgb(CByte(v >> 24), CByte((v >> 16) And 255), CByte((v >> 8) And 255), CByte(v And 255))

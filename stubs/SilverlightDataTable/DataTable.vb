@@ -147,11 +147,6 @@ Namespace Silverlight
             T.Inner.Rows.Add(row.Inner)
         End Sub
 
-        ''' <summary>Inserts the row at position index (the end when index is past it).</summary>
-        Public Sub InsertAt(ByVal row As DataRow, ByVal index As Integer)
-            T.Inner.Rows.InsertAt(row.Inner, index)
-        End Sub
-
         ''' <summary>Takes the row out of the table at once (no Deleted state).</summary>
         Public Sub Remove(ByVal row As DataRow)
             T.Forget(row.Inner)
