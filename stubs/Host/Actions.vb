@@ -5,12 +5,14 @@
 '                                                 http://localhost/ClientBin/LoginEnter.xap), raises Startup
 '                                                 (which shows the RootVisual) and runs pending dispatcher work.
 '   a.Run(line) As String                          one action, as typed; returns what it prints:
-'       set NAME VALUE | click NAME | show [NAME] | wait SECONDS | quit
+'       set NAME VALUE | click NAME | doubleclick NAME | show [NAME] | wait SECONDS | quit
 '   a.Find(name) As Object                         the element a NAME denotes, or Nothing.
 ' NAME: an x:Name, or a dotted path through nested controls (layout.TextBox1), looked up in the topmost
 ' open window first, then the other open windows, then the root visual (a name not in a scope is also
 ' searched for in the nested controls' scopes); GRID[row].HEADER is the button in that data-grid row's
-' cell under the column whose header text is HEADER.
+' cell under the column whose header text is HEADER; LIST[i] is item i of a list or menu (LIST[i][j] item j
+' of that item's items, LIST[i].NAME a named element inside it); CHART[i] is object i of a chart (its series,
+' indicators and line studies, as show numbers them), which click selects and doubleclick double-clicks.
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Windows
@@ -75,8 +77,12 @@ Public Class Actions
                 result = DoSet(name, value)
             Case "click"
                 result = DoClick(rest)
+            Case "doubleclick"
+                Dim s As ModulusFE.Series = TryCast(Find(rest), ModulusFE.Series)
+                If s Is Nothing Then Return "[host] " & rest & " is not a chart series"
+                Dispatcher.Invoke(AddressOf s.PerformDoubleClick)
             Case Else
-                result = "[host] unknown action: " & verb & " (set, click, show, wait, quit)"
+                result = "[host] unknown action: " & verb & " (set, click, doubleclick, show, wait, quit)"
         End Select
         Return result
     End Function
@@ -96,11 +102,17 @@ Public Class Actions
     End Function
 
     Public Function Find(ByVal name As String) As Object
-        Dim m As Match = Regex.Match(name, "^(.+)\[(\d+)\]\.(.+)$")
+        Dim m As Match = Regex.Match(name, "^(.+?)((?:\[\d+\])+)(?:\.(.+))?$")
         If m.Success Then
-            Dim grid As DataGrid = TryCast(Find(m.Groups(1).Value), DataGrid)
-            If grid Is Nothing Then Return Nothing
-            Return CellButton(grid, Integer.Parse(m.Groups(2).Value), m.Groups(3).Value)
+            Dim cur As Object = Find(m.Groups(1).Value)
+            For Each i As Match In Regex.Matches(m.Groups(2).Value, "\d+")
+                If TypeOf cur Is DataGrid Then Return CellButton(DirectCast(cur, DataGrid), Integer.Parse(i.Value), m.Groups(3).Value)
+                cur = ItemAt(cur, Integer.Parse(i.Value))
+            Next
+            For Each p As String In If(m.Groups(3).Success, m.Groups(3).Value.Split("."c), {})
+                cur = FindIn(cur, p)
+            Next
+            Return cur
         End If
         Dim parts As String() = name.Split("."c)
         For Each root As FrameworkElement In Roots()
@@ -112,6 +124,12 @@ Public Class Actions
             If cur IsNot Nothing Then Return cur
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>Item i of a list or menu, object i of a chart, else Nothing.</summary>
+    Private Shared Function ItemAt(ByVal owner As Object, ByVal i As Integer) As Object
+        Dim all As IList = If(TypeOf owner Is ItemsControl, DirectCast(owner, ItemsControl).Items, If(TypeOf owner Is ModulusFE.StockChartX, DirectCast(owner, ModulusFE.StockChartX).Objects, Nothing))
+        Return If(all IsNot Nothing AndAlso i < all.Count, all(i), Nothing)
     End Function
 
     ''' <summary>A name in the element's own scope, else in the scopes met going down its tree and named controls (breadth first).</summary>
@@ -183,6 +201,10 @@ Public Class Actions
             Dispatcher.Invoke(AddressOf DirectCast(el, ButtonBase).PerformClick)
         ElseIf TypeOf el Is MenuItem Then
             Dispatcher.Invoke(AddressOf DirectCast(el, MenuItem).PerformClick)
+        ElseIf TypeOf el Is ModulusFE.Series Then
+            Dispatcher.Invoke(AddressOf DirectCast(el, ModulusFE.Series).PerformClick)
+        ElseIf TypeOf el Is ModulusFE.LineStudies.LineStudy Then
+            Dispatcher.Invoke(AddressOf DirectCast(el, ModulusFE.LineStudies.LineStudy).PerformClick)
         ElseIf TypeOf el Is UIElement Then
             Dim u As UIElement = DirectCast(el, UIElement)
             Dispatcher.Invoke(AddressOf u.RaiseMouseLeftButtonDown)
@@ -313,13 +335,20 @@ Public Class Actions
         If text <> "" Then sb.Append(" """).Append(text).Append("""")
         If TypeOf el Is ItemsControl AndAlso Not TypeOf el Is TabControl Then
             Dim ic As ItemsControl = DirectCast(el, ItemsControl)
-            If ic.Items.Count > 0 Then sb.Append(" items: ").Append(String.Join(" | ", ic.Items.Cast(Of Object)().Select(Function(i) Describe.ItemText(ic, i))))
+            If ic.Items.Count > 0 Then sb.Append(" items: ").Append(String.Join(" | ", ic.Items.Cast(Of Object)().Select(Function(x, i) "[" & i & "] " & Describe.ItemText(ic, x))))
         End If
         Dim u As UIElement = TryCast(el, UIElement)
         If u IsNot Nothing AndAlso u.Visibility <> Visibility.Visible Then sb.Append(" (hidden)")
         Dim c As Control = TryCast(el, Control)
         If c IsNot Nothing AndAlso Not c.IsEnabled Then sb.Append(" (disabled)")
         sb.AppendLine()
+        Dim chart As ModulusFE.StockChartX = TryCast(el, ModulusFE.StockChartX)
+        If chart IsNot Nothing Then
+            Dim objs As List(Of Object) = chart.Objects
+            For i As Integer = 0 To objs.Count - 1
+                sb.Append("  [").Append(i).Append("] ").Append(objs(i).ToString()).AppendLine(If(CObj(objs(i)).Selected, " (selected)", ""))
+            Next
+        End If
         Dim g As DataGrid = TryCast(el, DataGrid)
         If g IsNot Nothing Then
             Dim cols As List(Of DataGridColumn) = g.Columns.ToList()

@@ -1,12 +1,14 @@
-' Stand-in for the ModulusFE StockChartX dialogs (ModulusFE.Controls): nothing is shown; the dialog
-' keeps its colour and style, and OK() stands for the user's OK press.
+' Stand-in for the ModulusFE StockChartX dialogs (ModulusFE.Controls): a dialog is a window like the
+' others ([window] when shown); the colour dialog shows its colour as text (#AARRGGBB) that a user may
+' type over (#AARRGGBB or #RRGGBB), and its OK button takes that colour and raises OnOK.
 Imports System.Windows.Controls
+Imports System.Windows.Markup
 Imports System.Windows.Media
 
 Namespace ModulusFE.Controls
 
     Public Class Dialog
-        Inherits Control
+        Inherits ChildWindow
 
         Public Enum DialogStyle
             ModalDialog = 0
@@ -14,25 +16,11 @@ Namespace ModulusFE.Controls
         End Enum
 
         Public Property AppRoot As Panel
-        Public Property IsOpen As Boolean
         Private _style As DialogStyle
-
-        ''' <summary>The dialog shown last and still open (how a test reaches a dialog the code keeps no reference to).</summary>
-        Public Shared Property Current As Dialog
-
-        Public Overloads Sub Show()
-            Show(DialogStyle.ModalDialog)
-        End Sub
 
         Public Overloads Sub Show(ByVal style As DialogStyle)
             _style = style
-            IsOpen = True
-            Current = Me
-        End Sub
-
-        Public Sub Close()
-            IsOpen = False
-            If Current Is Me Then Current = Nothing
+            Show()
         End Sub
     End Class
 
@@ -42,11 +30,29 @@ Namespace ModulusFE.Controls
         Public Event OnOK As EventHandler
         Public Property CurrentColor As Color
 
-        ''' <summary>The user's OK press: closes the dialog and raises OnOK (a test or host calls it).</summary>
-        Public Sub OK()
+        Public Sub New()
+            XamlLoader.Load(Me, "<controls:ChildWindow xmlns=""http://schemas.microsoft.com/winfx/2006/xaml/presentation"" xmlns:x=""http://schemas.microsoft.com/winfx/2006/xaml"" " &
+                "xmlns:controls=""clr-namespace:System.Windows.Controls;assembly=System.Windows.Controls"" Title=""Color"" Loaded=""ShowColor""><StackPanel>" &
+                "<TextBox x:Name=""ColorValue""/><Button x:Name=""OKButton"" Content=""OK"" Click=""OKButton_Click""/>" &
+                "<Button x:Name=""CancelButton"" Content=""Cancel"" Click=""CancelButton_Click""/></StackPanel></controls:ChildWindow>", "ColorDialog")
+        End Sub
+
+        Private Sub ShowColor(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+            CType(FindName("ColorValue"), TextBox).Text = CurrentColor.ToString()
+        End Sub
+
+        ''' <summary>The user's OK press: takes the typed colour, closes the dialog and raises OnOK.</summary>
+        Private Sub OKButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+            Dim s As String = CType(FindName("ColorValue"), TextBox).Text.Trim().TrimStart("#"c)
+            Dim v As UInteger = UInteger.Parse(If(s.Length = 6, "FF", "") & s, Globalization.NumberStyles.HexNumber)
+            CurrentColor = Color.FromArgb(CByte(v >> 24), CByte((v >> 16) And 255), CByte((v >> 8) And 255), CByte(v And 255))
             Close()
             ' a routed event, as from the dialog's OK button (the older page handles it as one)
-            RaiseEvent OnOK(Me, New System.Windows.RoutedEventArgs())
+            RaiseEvent OnOK(Me, e)
+        End Sub
+
+        Private Sub CancelButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
+            Close()
         End Sub
     End Class
 

@@ -36,8 +36,18 @@ Namespace ModulusFE.LineStudies
         Public Property Parameters As Object()
         Public Property StrokeThickness As Double = 1
         Public Property StrokeType As LinePattern = LinePattern.Solid
-        ''' <summary>Set by the user's click on the chart; a test may set it.</summary>
+        ''' <summary>Set by the user's click on the chart.</summary>
         Public Property Selected As Boolean
+
+        ''' <summary>The user's click on the study: it becomes the chart's one selected object.</summary>
+        Public Sub PerformClick()
+            Panel.Chart.SelectOnly(Me)
+        End Sub
+
+        ''' <summary>Type, key and stroke colour.</summary>
+        Public Overrides Function ToString() As String
+            Return StudyType.ToString() & " " & Key & If(TypeOf Stroke Is SolidColorBrush, " " & CType(Stroke, SolidColorBrush).Color.ToString(), "")
+        End Function
     End Class
 
     Public Class ImageObject

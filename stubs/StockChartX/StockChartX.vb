@@ -83,8 +83,18 @@ Namespace ModulusFE
         Friend Panel As ChartPanel
         Friend Color As Color
         Public Property ShowInHeatMap As Boolean
-        ''' <summary>Set by the user's click on the chart; a test may set it.</summary>
+        ''' <summary>Set by the user's click on the chart.</summary>
         Public Property Selected As Boolean
+
+        ''' <summary>The user's click on the series: it becomes the chart's one selected object.</summary>
+        Public Sub PerformClick()
+            Chart.SelectOnly(Me)
+        End Sub
+
+        ''' <summary>The user's double click on the series: raises the chart's SeriesDoubleClick.</summary>
+        Public Sub PerformDoubleClick()
+            Chart.RaiseSeriesDoubleClick(Me)
+        End Sub
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As DataEntry
             Get
@@ -169,6 +179,26 @@ Namespace ModulusFE
                 Return l
             End Get
         End Property
+
+        ''' <summary>The series (indicators among them), then the line studies: the objects a user can click, in the host's CHART[i] order.</summary>
+        Public ReadOnly Property Objects As List(Of Object)
+            Get
+                Return _series.Cast(Of Object)().Concat(_studies).ToList()
+            End Get
+        End Property
+
+        Friend Sub SelectOnly(ByVal obj As Object)
+            For Each s In _series
+                s.Selected = s Is obj
+            Next
+            For Each s In _studies
+                s.Selected = s Is obj
+            Next
+        End Sub
+
+        Friend Sub RaiseSeriesDoubleClick(ByVal s As Series)
+            RaiseEvent SeriesDoubleClick(Me, New SeriesDoubleClickEventArgs With {.Series = s})
+        End Sub
 
         ''' <summary>Removes every series, value, panel, indicator and line study.</summary>
         Public Sub ClearAll()
@@ -400,7 +430,7 @@ Namespace ModulusFE
             End If
             sb.Append("; series: " & List(_series.Where(Function(s) Not TypeOf s Is Indicator).Select(Function(s) s.Name & " " & Num(s.LastValue))))
             sb.Append("; indicators: " & List(_series.OfType(Of Indicator)().Select(Function(s) s.Name & " " & Num(s.LastValue) & " (panel " & s.Panel.Index & ")")))
-            sb.Append("; line studies: " & List(_studies.Select(Function(s) s.StudyType.ToString() & " " & s.Key)))
+            sb.Append("; line studies: " & List(_studies.Select(Function(s) s.ToString())))
             sb.Append("; panels " & Panels.Count)
             sb.Append("; price style " & PriceStyle.ToString())
             sb.Append("; cross-hairs " & OnOff(CrossHairs) & ", x grid " & OnOff(XGrid) & ", y grid " & OnOff(YGrid) & ", darvas boxes " & OnOff(DarvasBoxes))

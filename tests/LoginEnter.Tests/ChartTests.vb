@@ -1,7 +1,6 @@
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports System.Windows.Controls
-Imports System.Windows.Threading
 Imports FXClientUDLL
 Imports ModulusFE
 Imports Xunit
@@ -63,13 +62,20 @@ Public Class ChartTests
             w.Run("click pgchar.Reset.BtnTool")
             Assert.Equal(0, chart.FirstVisibleRecord)
 
-            Dim menu = w.Find(Of MenuItem)("pgchar.AddIndicatorSet")
-            Dim sma = menu.Items.Cast(Of MenuItem)().SelectMany(Function(g) g.Items.Cast(Of MenuItem)()).
-                Single(Function(i) CStr(i.Header) = Helper.lwc.IndicatorWords.Single(Function(n) n(0) = "Simple Moving Average")(SF.LW.L))
-            Dispatcher.Invoke(AddressOf sma.PerformClick)
+            ' Simple Moving Average from the technical-analysis menu; selected on the chart, Delete removes it.
+            Dim smaName As String = Helper.lwc.IndicatorWords.Single(Function(n) n(0) = "Simple Moving Average")(SF.LW.L)
+            Dim groups = w.Find(Of MenuItem)("pgchar.AddIndicatorSet").Items.Cast(Of MenuItem)().Select(Function(g) g.Items.Cast(Of MenuItem)().Select(Function(i) CStr(i.Header)).ToList()).ToList()
+            Dim group As Integer = groups.FindIndex(Function(g) g.Contains(smaName))
+            w.Run("click pgchar.AddIndicatorSet[" & group & "][" & groups(group).IndexOf(smaName) & "]")
             Assert.Matches("indicators: Simple Moving Average \d", chart.ToString())
-            w.Run("click pgchar.DeleteAll.BtnTool")
+            w.Run("click pgchar.StockChartXIGI[" & chart.Objects.FindIndex(Function(o) o.ToString() = "Simple Moving Average") & "]", "click pgchar.Delete.BtnTool")
             Assert.Contains("indicators: none", chart.ToString())
+
+            ' A trend line from the line-study menu, in the colour typed into the colour dialog.
+            w.Run("click pgchar.AddLineStudySet[0][0]", "set ColorValue #FF0000FF", "click OKButton")
+            Assert.Matches("line studies: TrendLine \S+ #FF0000FF;", chart.ToString())
+            w.Run("click pgchar.DeleteAll.BtnTool")
+            Assert.Contains("line studies: none", chart.ToString())
             Assert.True(Follows(w, chart, "LLGUSD", 5))
         End Using
     End Sub

@@ -1,7 +1,6 @@
 Imports System.Windows
 Imports System.Windows.Browser
 Imports System.Windows.Controls
-Imports System.Windows.Threading
 Imports FXClientUDLL
 Imports Xunit
 
@@ -32,7 +31,7 @@ Public Class MessageTests
 
             ' The private message opens with its date and text.
             Dim k As Integer = want.FindIndex(Function(s) s.Contains("[" & SF.LW.PrivateMessage(SF.LW.L) & "]"))
-            Dispatcher.Invoke(AddressOf CType(items(k).FindName("TxtTitle"), TextBlock).RaiseMouseLeftButtonDown)
+            w.Run("click MyList[" & k & "].TxtTitle")
             Dim shown As PGmgToClient = Assert.IsType(Of PGmgToClient)(ChildWindow.OpenWindows.Last())
             Assert.Equal(Text(items(k), "TxtTitle"), CStr(shown.Title))
             Assert.Equal(Text(items(k), "TxtDate"), w.Find(Of TextBlock)("TxtShowDT").Text)
