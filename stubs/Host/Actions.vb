@@ -346,7 +346,7 @@ Public Class Actions
         If chart IsNot Nothing Then
             Dim objs As List(Of Object) = chart.Objects
             For i As Integer = 0 To objs.Count - 1
-                sb.Append("  [").Append(i).Append("] ").Append(objs(i).ToString()).AppendLine(If(CObj(objs(i)).Selected, " (selected)", ""))
+                sb.Append("  [").Append(i).Append("] ").Append(objs(i).ToString()).AppendLine(If(objs(i).Selected, " (selected)", ""))
             Next
         End If
         Dim g As DataGrid = TryCast(el, DataGrid)
