@@ -109,7 +109,7 @@ Public Class Charfrm
             ' A period chart or several symbols gives one line series per symbol. A single symbol
             ' gives an OHLC series instead.
             If JustPeriod Or PDT.Length > 1 Then
-                StackStyle.AddSeries(PDSymbo(j), SeriesTypeEnum.stCandleChart)
+                StackStyle.AddSeries(PDSymbo(j), SeriesTypeEnum.stLineChart)
                 StackStyle.SeriesColor(PDSymbo(j), Colors.Red)
 
             Else
@@ -217,10 +217,9 @@ Public Class Charfrm
         If JustPeriod Or PDT.Length > 1 Then
             If JustPeriod Then
                 Dim k As Integer
-                ' The record index is the position of dr in the first table, found by reference.
-                ' If dr is not found, k ends at Rows.Count.
-                For k = 0 To PDT(0).Rows.Count - 1
-                    If PDT(0).Rows(k) Is dr Then
+                ' The record index is the position of dr in its own table, found by reference.
+                For k = 0 To dr.Table.Rows.Count - 1
+                    If dr.Table.Rows(k) Is dr Then
                         Exit For
                     End If
                 Next
@@ -240,10 +239,17 @@ Public Class Charfrm
             End If
 
         Else
+            ' The bar at the row's date is edited in place, one part at a time.
             If AskAuto Then
-                StackStyle.AppendOHLCValues(SymBol, dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.OpenAsk.Alias)), GetPrice(l, dr(_priceRecord.HighAsk.Alias)), GetPrice(l, dr(_priceRecord.LowAsk.Alias)), GetPrice(l, dr(_priceRecord.CloseAsk.Alias)))
+                StackStyle.EditValue(SymBol & ".open", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.OpenAsk.Alias)))
+                StackStyle.EditValue(SymBol & ".high", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.HighAsk.Alias)))
+                StackStyle.EditValue(SymBol & ".low", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.LowAsk.Alias)))
+                StackStyle.EditValue(SymBol & ".close", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.CloseAsk.Alias)))
             Else
-                StackStyle.AppendOHLCValues(SymBol, dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.OpenBid.Alias)), GetPrice(l, dr(_priceRecord.HighBid.Alias)), GetPrice(l, dr(_priceRecord.LowBid.Alias)), GetPrice(l, dr(_priceRecord.CloseBid.Alias)))
+                StackStyle.EditValue(SymBol & ".open", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.OpenBid.Alias)))
+                StackStyle.EditValue(SymBol & ".high", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.HighBid.Alias)))
+                StackStyle.EditValue(SymBol & ".low", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.LowBid.Alias)))
+                StackStyle.EditValue(SymBol & ".close", dr(_priceRecord.PriceDate.Alias), GetPrice(l, dr(_priceRecord.CloseBid.Alias)))
             End If
         End If
 

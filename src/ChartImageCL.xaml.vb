@@ -38,7 +38,7 @@ Partial Public Class ChartImageCL
     ''' </summary>
     Shared Sub New()
         MyImageSource_ = DependencyProperty.Register("MyImageSource", GetType(String), GetType(ChartImageCL), New PropertyMetadata("默认属性值", New PropertyChangedCallback(AddressOf OnTextPropertyChanged)))
-        CanCeck = DependencyProperty.Register("CanCheck", GetType(Boolean), GetType(ChartImageCL), New PropertyMetadata(False))
+        CanCeck = DependencyProperty.Register("CanChecked", GetType(Boolean), GetType(ChartImageCL), New PropertyMetadata(False))
     End Sub
 
     ''' <summary>
@@ -67,7 +67,7 @@ Partial Public Class ChartImageCL
 
     Private Sub OnTextPropertyChanged(ByVal e As DependencyPropertyChangedEventArgs)
         ' Both relative and absolute paths are accepted.
-        MyChartImage.Source = New System.Windows.Media.Imaging.BitmapImage(New Uri(CStr(e.NewValue), UriKind.RelativeOrAbsolute))
+        MyChartImage.Source = If(e.NewValue Is Nothing, Nothing, New System.Windows.Media.Imaging.BitmapImage(New Uri(CStr(e.NewValue), UriKind.RelativeOrAbsolute)))
     End Sub
 
     Private Sub BtnTool_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles BtnTool.Click

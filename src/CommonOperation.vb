@@ -289,10 +289,11 @@ Public Module CommonOperation
 
 #Region "Limit Order Related"
     ''' <summary>
-    ''' Compares the current quote with the order's limits. Status 1 means within Alert of a limit,
-    ''' 2 means the upper limit is reached, 3 means the lower limit is reached.
+    ''' Compares the current quote with the order's limits and returns the status: 0 means no
+    ''' limit is near, 1 means within Alert of a limit, 2 means the upper limit is reached, 3 means
+    ''' the lower limit is reached.
     ''' </summary>
-    Public Sub RefreshLimitOrder(ByVal dr As DataRow, ByVal Alert As Integer)
+    Public Function RefreshLimitOrder(ByVal dr As DataRow, ByVal Alert As Integer) As Integer
         Dim bs As Boolean = dr(SF.FXSO.LimitOrder.BuyorSell.Alias)
         Dim nowPrice As Decimal
         Dim cur As Integer = SC.CF.GetProductIndex(dr(SF.FXSO.LimitOrder.Product.Alias))
@@ -327,8 +328,8 @@ Public Module CommonOperation
                 status = 3
             End If
         End If
-
-    End Sub
+        Return status
+    End Function
 
     ''' <summary>
     ''' True when d lies within MaxRange points of the group's market price, both ends included. If
@@ -951,7 +952,6 @@ Public Module CommonOperation
 
     ''' <summary>
     ''' Same stepping as AddLots, but it starts at the client's minimum lots and stops at Max.
-    ''' username goes through CInt, so it must be numeric text.
     ''' </summary>
     Public Sub AddLotsNew(ByVal cb As System.Windows.Controls.ComboBox, ByVal Max As Decimal, Optional ByVal username As String = "")
         Dim i As Integer = 0
@@ -959,7 +959,7 @@ Public Module CommonOperation
         Dim LotsInc As Decimal
         Dim clientdr As DataRow = SC.CF.GetClientDR(username)
 
-        LotsMulti = SC.CF.GetMinLots(CInt(username), "")
+        LotsMulti = SC.CF.GetMinLots(0, username)
         LotsInc = SC.CF.GetClientLotsMultiplier(0, username)
         Dim MaxLots As Decimal = Max
 
@@ -1304,9 +1304,9 @@ Public Module CommonOperation
             u.Add(v2)
 
             Dim vfa As New ISViewFieldArray
-            ' elements is 1-based here. Only the first ten union fields are re-parented and
-            ' exposed through ViewFields.
-            For i As Integer = 1 To 10
+            ' elements is 1-based here. All thirteen union fields are re-parented and exposed
+            ' through ViewFields.
+            For i As Integer = 1 To 13
                 u.ViewFields.elements(i).ParentView = Me
                 vfa.Add(u.ViewFields.elements(i))
             Next
@@ -1318,9 +1318,12 @@ Public Module CommonOperation
             InDeposit = u.ViewFields.elements(5)
             OutDeposit = u.ViewFields.elements(6)
             NetAdjust = u.ViewFields.elements(7)
-            DayCommissionValue = u.ViewFields.elements(8)
-            NightCommissionValue = u.ViewFields.elements(9)
-            SystemDate = u.ViewFields.elements(10)
+            PandL = u.ViewFields.elements(8)
+            Interest = u.ViewFields.elements(9)
+            Floating = u.ViewFields.elements(10)
+            DayCommissionValue = u.ViewFields.elements(11)
+            NightCommissionValue = u.ViewFields.elements(12)
+            SystemDate = u.ViewFields.elements(13)
 
             ViewFields = vfa
 

@@ -3,7 +3,8 @@ Imports System.Reflection
 Public Class DataRowForBusinessObject
     ''' <summary>
     ''' Makes one t per row with its parameterless constructor, copying each cell to the property
-    ''' named like its column; an unmatched column throws. No rows gives an empty list.
+    ''' named like its column; an unmatched column throws. An empty cell sets Nothing, which any
+    ''' property type takes. No rows gives an empty list.
     ''' </summary>
     Public Function DataTableToObjectArray(ByVal DT As DataTable, ByVal t As Type) As List(Of Object)
         Dim p As Reflection.PropertyInfo() = t.GetProperties
@@ -12,8 +13,8 @@ Public Class DataRowForBusinessObject
         For r As Integer = 0 To DT.Rows.Count - 1
             InsObj = t.InvokeMember("Constructor", BindingFlags.CreateInstance, Nothing, Nothing, New Object() {})
             For c As Integer = 0 To DT.Columns.Count - 1
-                If DT.Rows(r).Item(c) Is Nothing Then
-                    t.GetProperty(DT.Columns(c).ColumnName).SetValue(InsObj, DBNull.Value, Nothing)
+                If DT.Rows(r).Item(c) Is Nothing OrElse DT.Rows(r).Item(c) Is DBNull.Value Then
+                    t.GetProperty(DT.Columns(c).ColumnName).SetValue(InsObj, Nothing, Nothing)
                 Else
                     t.GetProperty(DT.Columns(c).ColumnName).SetValue(InsObj, DT.Rows(r).Item(c), Nothing)
                 End If

@@ -31,7 +31,7 @@ Public Class LanguageWord
 
 #Region "Public文字"
     Public Shared productnameG As String() = {"伦敦金/美元", "倫敦金/美元", "LLGUSD"}
-    Public Shared productnameS As String() = {"倫敦銀/美元", "伦敦银/美元", "LLSUSD"}
+    Public Shared productnameS As String() = {"伦敦银/美元", "倫敦銀/美元", "LLSUSD"}
 #End Region
 
 #Region "系统性提示"
@@ -77,11 +77,7 @@ Public Class LanguageWord
     Public Shared ThreeLineBreak As String() = {"Three Line Break", "三值圖", "三值图"}
     Public Shared HeikinAshi As String() = {"Heikin-Ashi", "燭圖", "烛图"}
     Public Shared Renko As String() = {"Renko", "磚形圖", "砖形图"}
-    ''' <summary>
-    ''' The text is stored exactly as written and shown the same way unless it is later parsed as
-    ''' markup.
-    ''' </summary>
-    Public Shared PointFigure As String() = {"Point&amp;Figure", "XO圖", "XO图"}
+    Public Shared PointFigure As String() = {"Point&Figure", "XO圖", "XO图"}
     Public Shared Kagi As String() = {"Kagi", "折線圖", "折线图 "}
     Public Shared standard As String() = {"standard", "標准圖", "标准图"}
     Public Shared NormalCursor As String() = {"Normal Cursor", "正常鼠標", "正常鼠标"}

@@ -30,8 +30,8 @@ Partial Public Class MainPage
 
         ' 在 InitializeComponent() 调用之后添加任何初始化。
         widthT = Application.Current.Host.Content.ActualWidth
-        ' This size is captured once, before any resize, and is the reference every OnRaise call
-        ' scales against.
+        ' This size is the reference the first OnRaise call scales against; each call then keeps
+        ' the size it scaled to.
         hightT = Application.Current.Host.Content.ActualHeight
 
     End Sub
@@ -45,12 +45,13 @@ Partial Public Class MainPage
         ' throwing. A control with no explicit Width or Height keeps NaN after scaling.
         DoubleHight = Application.Current.Host.Content.ActualHeight
 
-        ' Factor is start size over current size, and each call multiplies the size the controls
-        ' have now, so repeated calls compound. Example: start width 1200 and current width 1000
-        ' give ScaleX 1.2, so a 500-wide control becomes 600, and a second call at the same host
-        ' size makes it 720.
-        ScaleX = widthT / DoubleWidth
-        ScaleY = hightT / DoubleHight
+        ' Factor is current size over the size of the last call, so the controls follow the host
+        ' and a second call at the same host size leaves them. Example: width 1000 then 1200 gives
+        ' ScaleX 1.2, so a 500-wide control becomes 600.
+        ScaleX = DoubleWidth / widthT
+        ScaleY = DoubleHight / hightT
+        widthT = DoubleWidth
+        hightT = DoubleHight
 
         'pgclent's
         pgclient.Width = pgclient.Width * ScaleX
@@ -776,7 +777,7 @@ Partial Public Class MainPage
     End Sub
     Sub ChangePassword(ByVal m As FXMessageG.ChangePasswordResult) Handles myc.ChangePasswordResult
 
-        MessageBox.Show(SF.LW.ChangingIsSuccess(SF.LW.L))
+        If m.OK Then MessageBox.Show(SF.LW.ChangingIsSuccess(SF.LW.L))
     End Sub
 
 

@@ -22,11 +22,11 @@ Partial Public Class PGDeal
 
     '重新交易
     Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Button1.Click
-        ' The countdown stops before validation, so invalid lots leave it stopped and no timeout
-        ' will be sent.
-        timeT.Stop()
+        ' The countdown stops only after validation, so invalid lots leave it running and the
+        ' quote still times out.
         '验证数据有效
         If SC.CheckValidLotsNewB(cbLots._TextBoxInput.Text, SC.CF.GetClientMaxLots(0, ""), "") = False Then Exit Sub
+        timeT.Stop()
         '数据有效
         Dim i = SC.CF.GetProductIndex(Helper.GetCurrencyE(CUrreny.Text))
 #Region "设置信息"
@@ -151,13 +151,13 @@ Partial Public Class PGDeal
                 Exit For
             End If
         Next
-        ' Every case checks RadioButton2, so a non-limit confirm sends Sell unless the trader
-        ' picks RadioButton1.
+        ' Buy checks RadioButton1 and the other cases RadioButton2, so a non-limit confirm sends
+        ' the default deal type unless the trader picks the other side.
         Select Case ISEnum
             Case ISEnumAutoNewPliq.AutoNewPliqtSatus.Sell
                 RadioButton2.IsChecked = True
             Case ISEnumAutoNewPliq.AutoNewPliqtSatus.Buy
-                RadioButton2.IsChecked = True
+                RadioButton1.IsChecked = True
             Case ISEnumAutoNewPliq.AutoNewPliqtSatus.AutoNewLimit
                 RadioButton2.IsChecked = True
                 ' For AutoNewLimit this replaces the default selection with the last lot item.
@@ -165,11 +165,11 @@ Partial Public Class PGDeal
         End Select
 
         If bool = True Then
-            ' This overwrites the product-specific format from above with two decimals. The
-            ' confirm handler sends TxtPrice.Text as Price, so this format decides the value sent.
-            TxtPrice.Text = ask.ToString("0.00")
+            ' The confirm handler sends TxtPrice.Text as Price, so the product's own format decides
+            ' the value sent.
+            TxtPrice.Text = ask.ToString(SC.CF.CurrencyFormat(product))
         Else
-            TxtPrice.Text = t.ToString("0.00")
+            TxtPrice.Text = t.ToString(SC.CF.CurrencyFormat(product))
         End If
 
         If ISEnum = ISEnumAutoNewPliq.AutoNewPliqtSatus.AutoNewLimit Then

@@ -193,7 +193,7 @@ Partial Public Class PGchar
             Dim existCount As Integer = StockCharTX.GetLineStudyCountByType(sstype)
 
             If (existCount > 0) Then
-                lsNewLineStudyUID += existCount
+                lsNewLineStudyUID &= existCount
             End If
 
             lpTempStudy = StockCharTX.AddLineStudy(sstype, lsNewLineStudyUID, New SolidColorBrush(DefaultColor), options)
@@ -223,7 +223,7 @@ Partial Public Class PGchar
 
         ' The chart is reloaded only once a connection has been flagged.
         If (IsConnection = True) Then
-            Curreny = Helper.GetCurrencyDisplay(Ccurry.SelectedItem.ToString)
+            Curreny = Helper.GetCurrencyE(Ccurry.SelectedItem.ToString)
             Graphsh()
         End If
     End Sub

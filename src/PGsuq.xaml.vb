@@ -49,7 +49,7 @@ Public Class PGsuq
             ' flag, with True as third argument read as the low.
             Bid = SC.CF.GetBuySellPrice(Pindext, False)
             Ask = SC.CF.GetBuySellPrice(Pindext, True)
-            If Not Bid = mybid And Not Ask = myaid Then
+            If Not Bid = mybid Or Not Ask = myaid Then
                 Display(Bid, Ask)
                 ' Stored only after Display, which compares the new bid with the last one to pick
                 ' the arrow and colours.

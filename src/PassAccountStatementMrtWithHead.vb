@@ -102,8 +102,7 @@ Public Class PassAccountStatementMrtWithHead
 		' below 0.1 shows two decimals and anything else shows one. For example, Buy 1.26 shows as
 		' "1.26" with a multiplier of 0.01 and as "1.3" with a multiplier of 1.
 		If Convert.ToDouble(SC.CF.GetClientLotsMultiplier(0, "")) < 0.1 Then
-			' CDec accepts Nothing as zero but rejects DBNull with an InvalidCastException, so
-			' this column must always hold a number.
+			' An empty cell arrives as Nothing, which CDec reads as zero.
 			e.Value = CDec(Data.PassAccountStatementNonSettled.Buy).ToString("0.00")
 		Else
 			e.Value = CDec(Data.PassAccountStatementNonSettled.Buy).ToString("0.0")

@@ -36,13 +36,13 @@ Public Class PgLLg
             Exit Sub
         End If
 
-        ' myprice is refreshed on every call, even when the bid/ask pair is left as it was.
+        ' myprice is refreshed on every call, even when neither bid nor ask has moved.
         myprice = SC.myc.PriceDTI.Rows(productIndex).Item(AliasString.PriceAlias)
 
 
         bid = SC.CF.GetBuySellPrice(productIndex, False)
         ask = SC.CF.GetBuySellPrice(productIndex, True)
-        If Not (bid = Me.mybid) And Not (ask = Me.myask) Then
+        If Not (bid = Me.mybid) Or Not (ask = Me.myask) Then
             ' Display compares against mybid as the previous bid, so it must run before mybid and
             ' myask are overwritten.
             Me.Display(bid, ask)

@@ -123,7 +123,7 @@ Partial Public Class PgLimter
             End If
         End If
         If Not LimitOrderCls.StopLossLimit.InputString Is Nothing Then
-            If Not SC.CheckRange(Helper.GetCurrencyE(CbProduct.SelectedItem.ToString()), "", LimitOrderCls.StopLossLimit.InputString, SF.LW.StopProfit(SF.LW.L)) Then
+            If Not SC.CheckRange(Helper.GetCurrencyE(CbProduct.SelectedItem.ToString()), "", LimitOrderCls.StopLossLimit.InputString, SF.LW.StopLoss(SF.LW.L)) Then
                 Return
             End If
         End If

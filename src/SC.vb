@@ -106,7 +106,7 @@ Public Class SC
 
             ' When the steps miss the maximum exactly, the maximum is added as the last choice.
             If CDec(com.Items(com.Items.Count - 1)) <> maslots Then
-                tstr = com.Items(t - 1).ToString().Split(".")(1)
+                tstr = com.Items(com.Items.Count - 1).ToString().Split(".")(1)
                 If tstr.Length > 1 Then
                     com.Items.Add(maslots.ToString("0.00"))
                 Else

@@ -271,7 +271,7 @@ Public Module SelectFunction
         Return iss
     End Function
     Public Function ServerDealerTransaction() As ISSelectArray
-        Dim iss As ISSelectArray
+        Dim iss As New ISSelectArray
         Return iss
     End Function
 

@@ -808,6 +808,7 @@ Public Module Statement
         Dim CHw As New ISConcatAnd
         CHw.Add(New ISOperator(SF.FXSO.Transaction.NonSettledLots, "0", OperatorType.Different))
         CHw.Add(New ISOperator(SF.FXSO.Transaction.IsCancel, "true", OperatorType.Different))
+        CHw.Add(TW)
         Dim obyarr = New ISExpressionArray
         obyarr.Add(TNW.User_id)
         obyarr.Add(TNW.Product)
@@ -828,6 +829,7 @@ Public Module Statement
 
         Dim CHw = New ISConcatAnd
         CHw.Add(ISFastExp.Equal(TNHW2.SystemDate, d.ToString("yyyy-MM-dd", SF.GetDateCalendarFormat)))
+        CHw.Add(TNHW)
 
         Dim obyarr = New ISExpressionArray
         obyarr.Add(TNHW2.ForeignTransaction.User_id)

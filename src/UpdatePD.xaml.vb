@@ -31,7 +31,7 @@ Partial Public Class UpdatePD
                     change.password = NewPassWord.Password
                     SC.myc.Password = NewPassWord.Password
                     SC.myc.Send(change)
-                    Me.DialogResult = False
+                    Me.DialogResult = True
                 End If
             End If
         End If

@@ -11,9 +11,9 @@ Public Class DataRowMode
         For j As Integer = 0 To DT.Rows.Count - 1 Step 1
             x = t.InvokeMember("Constructor", Reflection.BindingFlags.CreateInstance, Nothing, Nothing, New Object(-1) {})
             For i As Integer = 0 To DT.Columns.Count - 1
-                ' Empty cells are stored as DBNull.Value.
-                If DT.Rows(j)(i) Is Nothing Then
-                    t.GetProperty(DT.Columns(i).ColumnName).SetValue(x, DBNull.Value, Nothing)
+                ' Empty cells are stored as Nothing, which a String or DateTime property takes too.
+                If DT.Rows(j)(i) Is Nothing OrElse DT.Rows(j)(i) Is DBNull.Value Then
+                    t.GetProperty(DT.Columns(i).ColumnName).SetValue(x, Nothing, Nothing)
                 Else
                     t.GetProperty(DT.Columns(i).ColumnName).SetValue(x, DT.Rows(j)(i), Nothing)
                 End If

@@ -114,9 +114,11 @@ Partial Public Class frmChart
 
         TimerStart()
 
-        AfterConnected()
+        If C.ConnectionStatus = SocketManagedU.ClientProcess.EnumConnectionStatus.Ok Then
+            AfterConnected()
 
-        IsConnected = True
+            IsConnected = True
+        End If
 
         If C.ConnectionStatus <> SocketManagedU.ClientProcess.EnumConnectionStatus.Ok Then
             Helper.MessageBox.Show(C.ConnectErrorMessage)
@@ -344,11 +346,11 @@ errHand:
         If JustIsTick Or PDT.Length > 1 Or CType(0, ModulusFE.SeriesTypeEnum) = CurrentSeriesType Then
             If JustIsTick Then
                 Dim j As Integer
-                ' Tick edits are keyed by the row's position in the first table, found by
-                ' reference. A row that is not in that table leaves j at Rows.Count.
-                For j = 0 To PDT(0).Rows.Count - 1
+                ' Tick edits are keyed by the row's position in its own table, found by
+                ' reference.
+                For j = 0 To dr.Table.Rows.Count - 1
 
-                    If PDT(0).Rows(j) Is dr Then
+                    If dr.Table.Rows(j) Is dr Then
                         Exit For
                     End If
                 Next
@@ -367,10 +369,17 @@ errHand:
                 End If
             End If
         Else
+            ' The bar at the row's date is edited in place, one part at a time.
             If AskRadioBool Then
-                StockChartX1.AppendOHLCValues(SymBol, dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.OpenAsk.Alias)), GetPrice(i, dr(pr.HighAsk.Alias)), GetPrice(i, dr(pr.LowAsk.Alias)), GetPrice(i, dr(pr.CloseAsk.Alias)))
+                StockChartX1.EditValue(SymBol & ".open", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.OpenAsk.Alias)))
+                StockChartX1.EditValue(SymBol & ".high", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.HighAsk.Alias)))
+                StockChartX1.EditValue(SymBol & ".low", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.LowAsk.Alias)))
+                StockChartX1.EditValue(SymBol & ".close", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.CloseAsk.Alias)))
             Else
-                StockChartX1.AppendOHLCValues(SymBol, dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.OpenBid.Alias)), GetPrice(i, dr(pr.HighBid.Alias)), GetPrice(i, dr(pr.LowBid.Alias)), GetPrice(i, dr(pr.CloseBid.Alias)))
+                StockChartX1.EditValue(SymBol & ".open", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.OpenBid.Alias)))
+                StockChartX1.EditValue(SymBol & ".high", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.HighBid.Alias)))
+                StockChartX1.EditValue(SymBol & ".low", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.LowBid.Alias)))
+                StockChartX1.EditValue(SymBol & ".close", dr(pr.PriceDate.Alias), GetPrice(i, dr(pr.CloseBid.Alias)))
 
             End If
         End If

@@ -427,7 +427,7 @@ Partial Public Class frmChartIGI
             Dim newName As String = studyType
             Dim foundCount As Integer = StockChartXIGI.GetLineStudyCountByType(studyType)
             If foundCount > 0 Then
-                newName += foundCount
+                newName &= foundCount
             End If
             Dim ls As LineStudy = StockChartXIGI.AddLineStudy(studyType, newName, New SolidColorBrush(ColorPic.SelectedColor), parameters)
             ls.StrokeThickness = lineWidth
@@ -499,7 +499,7 @@ Partial Public Class frmChartIGI
             Dim newName As String = studyType
             Dim foundCount As Integer = StockChartXIGI.GetLineStudyCountByType(studyType)
             If foundCount > 0 Then
-                newName += foundCount
+                newName &= foundCount
             End If
             Dim ls As LineStudy = StockChartXIGI.AddLineStudy(studyType, newName, New SolidColorBrush(DefaultColor), parameters)
             ls.StrokeThickness = lineWidth
@@ -551,8 +551,6 @@ Partial Public Class frmChartIGI
         If _newPanelCreated Then
             targetPanel.Background = _chartPanelsBrush
         End If
-        StockChartXIGI.AddIndicator(parameters.IndicatorType, indicatorName, targetPanel, True)
-
         Try
 
             StockChartXIGI.AddIndicator(parameters.IndicatorType, indicatorName, targetPanel, True)
@@ -561,6 +559,7 @@ Partial Public Class frmChartIGI
             ' consume a suffix.
             _indicatorCount += 1
         Catch ex As Exception
+            Helper.MessageBox.Show(ex.ToString)
         End Try
     End Sub
 

@@ -73,6 +73,7 @@ Namespace FXClientUDLL
             Public Shared SpotPrice As String() = {"Spot Price", "即時價", "即时价"}
             Public Shared Statement As String() = {"Account Statement", "結單", "结单"}
             Public Shared StopProfit As String() = {"Take Profit", "止賺", "止盈"}
+            Public Shared StopLoss As String() = {"Stop Loss", "止蝕", "止损"}
             Public Shared StopSimple As String() = {"Stop", "止蝕/止賺", "止损/止盈"}
             Public Shared SystemDate As String() = {"System Date", "系統日期", "系统日期"}
             Public Shared TransactionNumber As String() = {"Transaction No.", "交易編號", "交易编号"}

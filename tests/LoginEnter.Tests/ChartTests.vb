@@ -74,6 +74,10 @@ Public Class ChartTests
             ' A trend line from the line-study menu, in the colour typed into the colour dialog.
             w.Run("click pgchar.AddLineStudySet[0][0]", "set ColorValue #FF0000FF", "click OKButton")
             Assert.Matches("line studies: TrendLine \S+ #FF0000FF;", chart.ToString())
+            ' A second one of that type takes the type's ID followed by the count, here 1.
+            w.Run("click pgchar.AddLineStudySet[0][0]", "click OKButton")
+            Dim ids = Regex.Match(chart.ToString(), "line studies: TrendLine (\d+) \S+, TrendLine (\d+) ").Groups
+            Assert.Equal(ids(1).Value & "1", ids(2).Value)
             w.Run("click pgchar.DeleteAll.BtnTool")
             Assert.Contains("line studies: none", chart.ToString())
             Assert.True(Follows(w, chart, "LLGUSD", 5))

@@ -89,6 +89,7 @@ Public Class DealTests
             w.Run("click pgllg4.ProductSell")
             Assert.True(deal.IsOpen)
             Assert.Equal(Helper.GetCurrencyDisplay("LLSUSD"), w.Find(Of TextBlock)("CUrreny").Text)
+            Assert.Matches("^\d+\.\d{" & SC.CF.CurrencyFormat("LLSUSD").Split("."c)(1).Length & "}$", w.Find(Of TextBlock)("TxtPrice").Text)
             Dim secs As Integer = SC.CF.GetTimeOut(SC.CF.GetProductIndex("LLSUSD"))
             w.Run("wait 2.5")
             Assert.True(CInt(w.Find(Of TextBlock)("TxtTime").Text) < secs)

@@ -37,6 +37,10 @@ Public Class MessageTests
             Assert.Equal(Text(items(k), "TxtDate"), w.Find(Of TextBlock)("TxtShowDT").Text)
             Assert.Equal(texts(k), w.Find(Of TextBox)("TxtContent").Text)
 
+            ' A second opening lists the same messages again.
+            w.Run("click TButton.Button4")
+            Assert.Equal(want.Count, ChildWindow.OpenWindows.OfType(Of PgMymessage)().Last().MyList.Items.Count)
+
             ' demo2's own private messages (seen by demo2 after a page reload) are not in demo's list.
             Dim other As Global.Host.Actions = Reload(w, "demo2", "demo2")
             other.Run("click TButton.Button4")
@@ -96,9 +100,14 @@ Public Class MessageTests
                 Assert.Equal("demo", CStr(client(pw)))
             Next
 
-            w.Run("set TxtOldPass demo", "set NewPassWord s3cret", "set ComfirPW s3cret", "click OKButton")
+            ' An empty new password is sent, the server refuses it and no success is shown.
+            w.Run("set TxtOldPass demo", "set NewPassWord ", "set ComfirPW ", "click OKButton", "wait 1")
+            Assert.DoesNotContain("[message]", w.Printed())
+            Assert.Equal("demo", CStr(client(pw)))
+
+            w.Run("click TButton.Button6", "set TxtOldPass demo", "set NewPassWord s3cret", "set ComfirPW s3cret", "click OKButton")
             Assert.True(w.WaitFor(Function() MessageBox.Shown.LastOrDefault() = SF.LW.ChangingIsSuccess(SF.LW.L) AndAlso CStr(client(pw)) = "s3cret"))
-            Assert.DoesNotContain(dlg, ChildWindow.OpenWindows)
+            Assert.DoesNotContain(ChildWindow.OpenWindows, Function(x) TypeOf x Is UpdatePD)
 
             ' A new login (page reload) refuses the old password and takes the new one.
             Dim again As Global.Host.Actions = Reload(w, "demo", "demo")
