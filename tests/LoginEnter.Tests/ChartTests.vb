@@ -5,7 +5,7 @@ Imports FXClientUDLL
 Imports ModulusFE
 Imports Xunit
 
-''' <summary>The price chart (issue 14).</summary>
+''' <summary>The price chart.</summary>
 Public Class ChartTests
 
     ''' <summary>Bar count, first and last bar time and last close, as the chart shows them.</summary>

@@ -3,7 +3,7 @@ Imports System.Windows.Controls
 Imports FXClientUDLL
 Imports Xunit
 
-''' <summary>Market deals, closing positions, stop orders, new and deleted limit orders (issue 12, jobs 1 to 5).</summary>
+''' <summary>Market deals, closing positions, stop orders, new and deleted limit orders.</summary>
 Public Class DealTests
     Private Shared ReadOnly T As Transaction_ = SF.FXSO.Transaction
     Private Shared ReadOnly L As LimitOrder = SF.FXSO.LimitOrder

@@ -2,7 +2,7 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports Xunit
 
-''' <summary>Start, language and login (issue 11, jobs 1 to 3).</summary>
+''' <summary>Start, language and login.</summary>
 Public Class LoginTests
 
     <Fact>

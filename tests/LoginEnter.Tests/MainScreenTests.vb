@@ -6,7 +6,7 @@ Imports System.Windows.Media
 Imports FXClientUDLL
 Imports Xunit
 
-''' <summary>The main screen's figures, quotes and connection state (issue 11, jobs 4 to 6).</summary>
+''' <summary>The main screen's figures, quotes and connection state.</summary>
 Public Class MainScreenTests
 
     <Fact>

@@ -4,7 +4,7 @@ Imports System.Windows.Controls
 Imports FXClientUDLL
 Imports Xunit
 
-''' <summary>Messages, news, password change and log out (issue 13, jobs 1 to 4).</summary>
+''' <summary>Messages, news, password change and log out.</summary>
 Public Class MessageTests
 
     <Fact>

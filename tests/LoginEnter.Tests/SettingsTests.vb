@@ -2,7 +2,7 @@ Imports System.Windows.Controls
 Imports FXClientUDLL
 Imports Xunit
 
-''' <summary>The Settings dialog (issue 10, item 10).</summary>
+''' <summary>The Settings dialog.</summary>
 Public Class SettingsTests
 
     <Fact>

@@ -3,7 +3,7 @@ Imports FXClientUDLL
 Imports FXClientUDLL.InfoSys
 Imports Xunit
 
-''' <summary>The account statement report (issue 15).</summary>
+''' <summary>The account statement report.</summary>
 Public Class StatementTests
 
     Private Shared Function Iso(ByVal d As Date) As String
